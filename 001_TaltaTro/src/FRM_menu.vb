@@ -269,10 +269,10 @@ Partial Public Class FRM_menu
                 File.Move(REP_PSION + "AAJOUTER.FIC", REP_PSION + "IDENT.DAT")
             End If
 
-            ' For each band, a pending NJ file replaces the MJ file with the same extension. The
-            ' extension comes from Complete_gauche on the band number with width 3 and fill "0"c.
+            ' For each band, a pending NJ file replaces the MJ file with the same extension: the
+            ' band's three-character code, as in every other file name.
             For i = 1 To NBR_BANDES
-                Chaine = Complete_gauche(NO_BANDE(i), 3, "0"c)
+                Chaine = Renvoie_code_bande_3_car(NO_BANDE(i))
                 If File.Exists(REP_PSION + "NJ." + Chaine) Then
                     If File.Exists(REP_PSION + "MJ." + Chaine) Then
                         File.Delete(REP_PSION + "MJ." + Chaine)

@@ -3136,7 +3136,7 @@ Module Fichier
         Dim Fichier_tmp As System.IO.FileInfo
 
         If NB_REP Then
-            Fichier = System.IO.File.Open(REP_PSION & "REP.TXT", IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Fichier = System.IO.File.Open(REP_PSION & "REP.TXT", IO.FileMode.Create, IO.FileAccess.Write)
             Ecrivain = New System.IO.StreamWriter(Fichier)
 
             nb_rep_non_vide = 0

@@ -160,7 +160,7 @@ Public Class TypPorteeDetail2
     ''' <summary>
     ''' i must lie between 0 and 25.
     ''' </summary>
-    Public Property NumPetit(ByVal i As Integer) As Integer
+    Default Public Property NumPetit(ByVal i As Integer) As Integer
         Get
             Return _numPetit(i)
         End Get

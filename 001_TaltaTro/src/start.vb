@@ -8,7 +8,7 @@ Public Module Start
 
 
     Public Sub Main()
-        Dim fHistorique_decoupeur As FRM_menu = New FRM_menu
+        Dim fHistorique_decoupeur As FRM_menu = My.Forms.FRM_menu
         Dim lecture As String
         Dim histo As Date
         Dim sortie_impossible As Boolean
