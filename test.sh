@@ -14,9 +14,11 @@ fi
 # TaltaTro reads \My Documents\CHEMIN.DAT and rewrites \My documents\CHEMIN.DAT: one folder.
 mkdir -p "/My Documents"
 [ -L "/My documents" ] || { rm -rf "/My documents"; ln -s "/My Documents" "/My documents"; }
+# ServeurFTP's tests talk to the FTP server stand-in of stubs/ftp-server.
+(exec 3<>/dev/tcp/127.0.0.1/21) 2>/dev/null || stubs/ftp-server/start.sh
 export MONO_IOMAP=all LANG=fr_FR.UTF-8 DOTNET_CLI_UI_LANGUAGE=en
 passed=0; failed=0; status=0
-for project in 001_TaltaTro/tests; do
+for project in 001_TaltaTro/tests 002_ServeurFTP/tests; do
   out=$(dotnet test "$project" 2>&1); rc=$?
   printf '%s\n' "$out"
   [ $rc -eq 0 ] || status=1

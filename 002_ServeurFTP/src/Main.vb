@@ -56,6 +56,10 @@ Module Main
         End If
     End Sub
 
+    Sub Main()
+        ProcessRequests()
+    End Sub
+
     <STAThread()> _
     Sub ProcessRequests()
         Dim chemin, command, nameParts() As String
@@ -75,8 +79,8 @@ Module Main
         ' This runs before debug mode can be turned on, so it always writes under c:\temp, and
         ' that folder must exist.
         Enregistre_debogage("Répertoire ftp : " & _base)
-        If Not System.IO.Directory.Exists(_base & " \Archives") Then
-            System.IO.Directory.CreateDirectory(_base & " \Archives")
+        If Not System.IO.Directory.Exists(_base & "\Archives") Then
+            System.IO.Directory.CreateDirectory(_base & "\Archives")
         End If
         Do Until stop1
             debogage = False
@@ -207,7 +211,7 @@ Module Main
                                     End If
                                 Next
                                 _fRequest.Close()
-                                If MyFtp.DownloadFile(destination, chemin, False) Then
+                                If MyFtp.DownloadFile(destination, chemin, (command = "SGET")) Then
                                     Enregistre_debogage("DownloadFile terminé...")
                                 Else
                                     Enregistre_debogage("DownloadFile échoué...")
