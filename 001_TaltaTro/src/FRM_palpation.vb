@@ -30,9 +30,11 @@ Public Class FRM_palpation
         Dim EnrPalpationAvantPage As TypPalpation
         Dim ModifPalpation As Boolean
 
-        ' The change test below compares against this, so it must hold the row's values from
-        ' before the writes that follow.
-        EnrPalpationAvantPage = Thinit.TPALPATION(Page)
+        ' The change test below compares against this copy of the row's values from before the
+        ' writes that follow.
+        With Thinit.TPALPATION(Page)
+            EnrPalpationAvantPage = New TypPalpation(.NumBatiment, .NumSalle, .NumCage, .NumFemelle, .NumMale, .CauseNonPalpation, .CodeFamille, .Maj, .CodeOperateur)
+        End With
 
         ' Enregistrement de la page courante
         Thinit.TPALPATION(Page).NumFemelle = NUM_lapine.Text
@@ -82,15 +84,15 @@ Public Class FRM_palpation
     End Sub 'Page_suivante
 
     ''' <summary>
-    ''' Swaps the animal data (female, male, cause, Maj, operator, and CodeFamille if the
-    ''' constructor copies it) between rows Rang and Page. Each row keeps its own building, room and
+    ''' Swaps the animal data (female, male, cause, family, Maj, operator) between rows Rang and
+    ''' Page. Each row keeps its own building, room and
     ''' cage. Both rows are written to the file and then replaced in memory. The parameter Page
     ''' hides the form field of the same name. The method writes to nom_fichier, so that must
     ''' already be set, as it is in Load.
     ''' </summary>
     Private Sub Permute_cages(ByVal Rang As Short, ByVal Page As Short)
-        Dim EnrRang As New TypPalpation(Thinit.TPALPATION(Page).NumBatiment, Thinit.TPALPATION(Page).NumSalle, Thinit.TPALPATION(Page).NumCage, Thinit.TPALPATION(Page).NumFemelle, Thinit.TPALPATION(Page).NumMale, Thinit.TPALPATION(Page).CauseNonPalpation, Thinit.TPALPATION(Page).Maj, Thinit.TPALPATION(Page).CodeOperateur)
-        Dim EnrPage As New TypPalpation(Thinit.TPALPATION(Rang).NumBatiment, Thinit.TPALPATION(Rang).NumSalle, Thinit.TPALPATION(Rang).NumCage, Thinit.TPALPATION(Rang).NumFemelle, Thinit.TPALPATION(Rang).NumMale, Thinit.TPALPATION(Rang).CauseNonPalpation, Thinit.TPALPATION(Rang).Maj, Thinit.TPALPATION(Rang).CodeOperateur)
+        Dim EnrRang As New TypPalpation(Thinit.TPALPATION(Page).NumBatiment, Thinit.TPALPATION(Page).NumSalle, Thinit.TPALPATION(Page).NumCage, Thinit.TPALPATION(Page).NumFemelle, Thinit.TPALPATION(Page).NumMale, Thinit.TPALPATION(Page).CauseNonPalpation, Thinit.TPALPATION(Page).CodeFamille, Thinit.TPALPATION(Page).Maj, Thinit.TPALPATION(Page).CodeOperateur)
+        Dim EnrPage As New TypPalpation(Thinit.TPALPATION(Rang).NumBatiment, Thinit.TPALPATION(Rang).NumSalle, Thinit.TPALPATION(Rang).NumCage, Thinit.TPALPATION(Rang).NumFemelle, Thinit.TPALPATION(Rang).NumMale, Thinit.TPALPATION(Rang).CauseNonPalpation, Thinit.TPALPATION(Rang).CodeFamille, Thinit.TPALPATION(Rang).Maj, Thinit.TPALPATION(Rang).CodeOperateur)
 
         'inversion des info cages et bat-salle
         EnrPage.NumBatiment = Thinit.TPALPATION(Page).NumBatiment
@@ -585,6 +587,7 @@ Public Class FRM_palpation
         FRM_change_cage.ShowDialog()
         ' Must follow ShowDialog so the band's lists are back before this form reads them again.
         Restore_salles()
+        Thinit.PROVENANCE = "PALPATION"
 
     End Sub
 
@@ -682,8 +685,8 @@ Public Class FRM_palpation
         ' The Next and Previous buttons read Correct after calling this handler, so it must be set
         ' before any early exit.
         Correct = True
-        ' Pages at or past the array's upper bound are not checked, and Correct stays True.
-        If Page >= Thinit.TPALPATION.GetUpperBound(0) Then
+        ' Pages past the array's upper bound are not checked, and Correct stays True.
+        If Page > Thinit.TPALPATION.GetUpperBound(0) Then
             Exit Sub
         End If
         Rang_permut_avant = 0
@@ -781,7 +784,7 @@ Public Class FRM_palpation
                 If CMD_resultat_right.Visible Then
                     CMD_resultat_right_Click(sender, e)
                 Else
-                    If Thinit.GESTION_PALPATION = False Then
+                    If Thinit.GESTION_PALPATION = False And CMD_suivant.Visible Then
                         CMD_suivant_Click(sender, e)
                     End If
                 End If

@@ -569,6 +569,7 @@ Public Class FRM_saillie
         UNE_SEULE_SAISIE = True
         FRM_change_cage.ShowDialog()
         Restore_salles()
+        PROVENANCE = "SAILLIE"
     End Sub
 
 
@@ -778,7 +779,7 @@ Public Class FRM_saillie
 
     End Sub
 
-    Private Sub NUM_cbx_male_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub NUM_cbx_male_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles NUM_cbx_male.KeyDown
 
         Select Case e.KeyCode
             Case Keys.Left : If CMD_left.Visible Then CMD_left_Click(sender, e)
@@ -797,7 +798,7 @@ Public Class FRM_saillie
     ''' 10, 20, 30, picking 30 gives 30, 20, 10 and picking 20 gives 20, 10, 30. If the pick is not
     ''' in slot 2, it is taken to be in slot 3.
     ''' </summary>
-    Private Sub NUM_cbx_male_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUM_cbx_male_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUM_cbx_male.TextChanged
 
         If Val(NUM_male(1).Text) <> Val(CBX_male.SelectedItem) Then
             If Val(NUM_male(2).Text) = Val(CBX_male.SelectedItem) Then
@@ -896,7 +897,7 @@ Public Class FRM_saillie
         Me.Close()
     End Sub
 
-    Private Sub CMD_left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CMD_left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_left.Click
 
         ' The arrows wrap around: left from the first male goes to the last, and right from the
         ' last goes to the first.
@@ -908,7 +909,7 @@ Public Class FRM_saillie
 
     End Sub
 
-    Private Sub CMD_right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CMD_right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_right.Click
 
         If CBX_male.SelectedIndex < CBX_male.Items.Count - 1 Then
             CBX_male.SelectedIndex += 1
@@ -918,7 +919,7 @@ Public Class FRM_saillie
 
     End Sub
 
-    Private Sub CBX_male_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CBX_male_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBX_male.SelectedIndexChanged
 
         NUM_cbx_male.Text = CStr(CBX_male.SelectedItem)
         Return

@@ -55,6 +55,7 @@ Friend Module Ui
     Sub Jouer(ByVal Lance As Action, ByVal ParamArray Etapes() As Etape)
         Dim Erreur As Exception = Nothing
         Dim Suivante As Integer = 0
+        Dim Vu As Form = Nothing
         Dim Fil As New Thread(
             Sub()
                 Dim Minuteur As New System.Windows.Forms.Timer With {.Interval = 100}
@@ -66,7 +67,8 @@ Friend Module Ui
                         Dim Dessus As Form = Application.OpenForms(Application.OpenForms.Count - 1)
                         If Not Dessus.Visible Then Exit Sub
                         Dim Texte As String = Texte_message(Dessus)
-                        If Texte IsNot Nothing AndAlso (Messages.Count = 0 OrElse Messages(Messages.Count - 1) <> Texte) Then Messages.Add(Texte)
+                        If Texte IsNot Nothing AndAlso Dessus IsNot Vu Then Messages.Add(Texte)
+                        Vu = Dessus
                         If Suivante >= Etapes.Length Then Exit Sub
                         Dim Etape As Etape = Etapes(Suivante)
                         If Etape.Message IsNot Nothing Then
@@ -136,6 +138,18 @@ Friend Module Ui
                                                  f.CMD_valider.PerformClick()
                                              End Sub)
     End Function
+
+    ''' <summary>A key pressed in a control: raises its KeyDown as the keyboard would.</summary>
+    Sub Touche(ByVal Controle As Control, ByVal Cle As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Controle, New Object() {New KeyEventArgs(Cle)})
+    End Sub
+
+    ''' <summary>Sets line n (from 1) of a text data file.</summary>
+    Sub Ligne(ByVal Fichier As String, ByVal n As Integer, ByVal Valeur As String)
+        Dim Texte() As String = Lignes(Fichier)
+        Texte(n - 1) = Valeur
+        File.WriteAllLines(Thinit.REP_PSION.Replace("\", "/") & Fichier, Texte)
+    End Sub
 
     Function Octets(ByVal Fichier As String) As Byte()
         Return File.ReadAllBytes(Thinit.REP_PSION.Replace("\", "/") & Fichier)
