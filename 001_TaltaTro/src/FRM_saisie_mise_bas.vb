@@ -191,7 +191,7 @@ Public Class FRM_saisie_mise_bas
          Thinit.TMISEBAS(Page).NbElimines, Thinit.TMISEBAS(Page).NbMorts1j, Thinit.TMISEBAS(Page).NbEcr1j, _
          Thinit.TMISEBAS(Page).NbMo, Thinit.TMISEBAS(Page).NbW1j, Thinit.TMISEBAS(Page).NbAdoptes, _
          Thinit.TMISEBAS(Page).NbPasses, Thinit.TMISEBAS(Page).NbVendus, Thinit.TMISEBAS(Page).PoidsFemelle, _
-         Thinit.TMISEBAS(Page).PoidsPortee, Thinit.TMISEBAS(Page).Moment, Thinit.TMISEBAS(Page).CodeFamille, Thinit.TMISEBAS(Page).CodeOperateur)
+         Thinit.TMISEBAS(Page).PoidsPortee, Thinit.TMISEBAS(Page).Moment, Thinit.TMISEBAS(Page).CodeFamille, Thinit.TMISEBAS(Page).CodeOperateur, Thinit.TMISEBAS(Page).Planate)
         Enr_avant = New TypMise_bas(Thinit.TMISEBAS(Rang).NumBatiment, Thinit.TMISEBAS(Rang).NumSalle, _
          Thinit.TMISEBAS(Rang).NumCage, Thinit.TMISEBAS(Rang).NumFemelle, Thinit.TMISEBAS(Rang).RangBande, _
          Thinit.TMISEBAS(Rang).RangIA, Thinit.TMISEBAS(Rang).Maj, Thinit.TMISEBAS(Rang).DateSaillie, _
@@ -199,7 +199,7 @@ Public Class FRM_saisie_mise_bas
          Thinit.TMISEBAS(Rang).NbElimines, Thinit.TMISEBAS(Rang).NbMorts1j, Thinit.TMISEBAS(Rang).NbEcr1j, _
          Thinit.TMISEBAS(Rang).NbMo, Thinit.TMISEBAS(Rang).NbW1j, Thinit.TMISEBAS(Rang).NbAdoptes, _
          Thinit.TMISEBAS(Rang).NbPasses, Thinit.TMISEBAS(Rang).NbVendus, Thinit.TMISEBAS(Rang).PoidsFemelle, _
-         Thinit.TMISEBAS(Rang).PoidsPortee, Thinit.TMISEBAS(Rang).Moment, Thinit.TMISEBAS(Rang).CodeFamille, Thinit.TMISEBAS(Rang).CodeOperateur)
+         Thinit.TMISEBAS(Rang).PoidsPortee, Thinit.TMISEBAS(Rang).Moment, Thinit.TMISEBAS(Rang).CodeFamille, Thinit.TMISEBAS(Rang).CodeOperateur, Thinit.TMISEBAS(Rang).Planate)
 
         '---> Le contenu
         Enr_avant.NumBatiment = Thinit.TMISEBAS(Page).NumBatiment
@@ -709,6 +709,7 @@ Public Class FRM_saisie_mise_bas
                             Mise_bas_ecran.NumBatiment = Lapine.NumBatiment
                             Mise_bas_ecran.NumFemelle = Lapine.NumFemelle
                             Mise_bas_ecran.RangBande = Lapine.RangBande
+                            Mise_bas_ecran.RangIA = Lapine.RangIA
                             Mise_bas_ecran.DateMiseBas = Lapine.DateMiseBas
                             Mise_bas_ecran.DateSaillie = Lapine.DateSaillie
                             Mise_bas_ecran.CodeFamille = Lapine.CodeFamille
@@ -990,6 +991,7 @@ Public Class FRM_saisie_mise_bas
         ' everything from the files.
         Thinit.TMISEBAS = New TypMise_bas(1) {}
         Thinit.TNO_LAPINE = New Long(1, 1) {}
+        Thinit.NB_LAPINES = 0
         Thinit.PROVENANCE = ""
         Rafraichir = True
 
@@ -1284,12 +1286,15 @@ Public Class FRM_saisie_mise_bas
         Dim Permute As Boolean
         Dim Lapine_existe As Short
 
+        ' Focus also leaves the field while the form is destroyed, after Closed has reset the
+        ' table and set Rafraichir: there is nothing to check then.
+        If Rafraichir Then Exit Sub
         ' Cleared first so that N only undoes a swap made by this very entry.
         Rang_permut_avant = 0
 
         ' A zero mother clears the row's counts in memory only. They reach the files at the next
         ' save, which for a zero mother also clears the date and the operator code.
-        If Val(Me.NUM_lapine.Text) = 0 And Page < Thinit.TMISEBAS.GetUpperBound(0) Then
+        If Val(Me.NUM_lapine.Text) = 0 And Page <= Thinit.TMISEBAS.GetUpperBound(0) Then
 
             Thinit.TMISEBAS(Page).NumFemelle = 0
             Thinit.TMISEBAS(Page).NbNesVifs = 0
@@ -1302,7 +1307,7 @@ Public Class FRM_saisie_mise_bas
             Thinit.TMISEBAS(Page).NbW1j = 0
             Thinit.TMISEBAS(Page).NbMo = 0
 
-        ElseIf Page < Thinit.TMISEBAS.GetUpperBound(0) Then
+        ElseIf Page <= Thinit.TMISEBAS.GetUpperBound(0) Then
 
             If Val(Me.NUM_lapine.Text) <> Thinit.TMISEBAS(Page).NumFemelle Then
 
@@ -1858,7 +1863,7 @@ Public Class FRM_saisie_mise_bas
             Me.DAT_date_mb.Text & ")"
             Portee.NUM_lapine.Text = Me.NUM_lapine.Text
 
-            Portee.Tag = "MISE-BAS"
+            Portee.Tag = "MB"
             If Thinit.Ident_portee = 1 Then
                 ' With Ident_portee 1 the litter screen accepts up to 25 young; otherwise its
                 ' limit is the reared count.

@@ -712,15 +712,17 @@ Public Class FRM_portee
 
         ' Rempli la ligne avec la précédente
         DT_portee.Rows(L + 1).Item(1) = Val(DT_portee.Rows(L).Item(1)) + 1
-        DT_portee.Rows(L + 1).Item(4) = Val(DT_portee.Rows(L).Item(4))
+        DT_portee.Rows(L + 1).Item(4) = Val(DT_portee.Rows(L).Item(4).ToString)
 
         DG_portee.Focus()
         If (Me.Tag = "SEVRAGE" And Thinit.SAISIE_POIDS_PETIT_SEVRAGE = True) Or (Me.Tag = "MB" And Thinit.SAISIE_POIDS_PETIT_MB = True) Then
-            ' These are grid column numbers. 5 is the weight and 4 the Puce column when no style
-            ' has been removed.
+            ' These are grid column numbers. 5 is the weight when no style has been removed; the
+            ' Puce column, or the state column without it, is looked up.
             DG_portee.CurrentCell = New DataGridCell(L + 1, 5)
+        ElseIf tableStyle.GridColumnStyles.Contains(puceColStyle) Then
+            DG_portee.CurrentCell = New DataGridCell(L + 1, tableStyle.GridColumnStyles.IndexOf(puceColStyle))
         Else
-            DG_portee.CurrentCell = New DataGridCell(L + 1, 4)
+            DG_portee.CurrentCell = New DataGridCell(L + 1, tableStyle.GridColumnStyles.IndexOf(etatColStyle))
         End If
         C = DG_portee.CurrentCell.ColumnNumber
     End Sub

@@ -65,7 +65,8 @@ Friend Module Ui
                     Sub()
                         If Application.OpenForms.Count = 0 Then Exit Sub
                         Dim Dessus As Form = Application.OpenForms(Application.OpenForms.Count - 1)
-                        If Not Dessus.Visible Then Exit Sub
+                        ' Shown and activated: several screens do their set-up in Activated.
+                        If Not Dessus.Visible OrElse Form.ActiveForm IsNot Dessus Then Exit Sub
                         Dim Texte As String = Texte_message(Dessus)
                         If Texte IsNot Nothing AndAlso Dessus IsNot Vu Then Messages.Add(Texte)
                         Vu = Dessus
