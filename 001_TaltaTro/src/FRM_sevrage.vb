@@ -55,7 +55,7 @@ Partial Public Class FRM_sevrage
         If OK = True Then
             With TSEVRAGE(Page)
                 .NumFemelle = CInt(Val(NUM_lapine.Text))
-                .NumMale = CInt(Val(NUM_male.Text))
+                If VISUALISER_MALE_MB = True Then .NumMale = CInt(Val(NUM_male.Text))
                 .NbSousMere = CShort(Val(NUM_sous_mere.Text))
                 .DateSevrage = ChaineToDate(DAT_date_sevrage.Text)
                 .NbSevres = CShort(Val(NUM_sevres.Text))
@@ -767,6 +767,7 @@ Partial Public Class FRM_sevrage
             Fe_portee.NUM_max.Text = CStr(Val(NUM_sous_mere.Text))
             Fe_portee.LBL_titre_form.Text = "Portee mere " & NUM_lapine.Text
             Fe_portee.formSevrage = Me
+            MODIF_PORTEE = False
             Fe_portee.ShowDialog()
             ' After a change in the litter form, the weaned count follows the count to raise.
             If MODIF_PORTEE = True Then
@@ -826,7 +827,7 @@ Partial Public Class FRM_sevrage
         ' by the most recent change of mother number.
         Rang_permut_avant = 0
         'teste si lapine a zero et si plus de lapines dans le fichier 
-        If Val(NUM_lapine.Text) = 0 And Page < TSEVRAGE.GetUpperBound(0) Then
+        If Val(NUM_lapine.Text) = 0 And Page <= TSEVRAGE.GetUpperBound(0) Then
             TSEVRAGE(Page).NumFemelle = 0
             TSEVRAGE(Page).NbSousMere = 0
             TSEVRAGE(Page).NbSevres = 0
@@ -834,7 +835,7 @@ Partial Public Class FRM_sevrage
             TSEVRAGE(Page).NbEliminesSevrage = 0
         Else
             'traitement de la cage courante
-            If Page >= TSEVRAGE.GetUpperBound(0) Then Exit Sub
+            If Page > TSEVRAGE.GetUpperBound(0) Then Exit Sub
             'test si lapine modifiee en milieu liste
             If Val(NUM_lapine.Text) <> TSEVRAGE(Page).NumFemelle Then
                 'test si lapine deja dans le fichier 

@@ -2806,6 +2806,10 @@ Module Fichier
         Lecteur = New System.IO.BinaryReader(Fichier)
         MAX = 0
         ReDim TSEVRAGE(1)
+        ReDim NO_BATIMENT_BANDE(1)
+        ReDim NO_SALLE_BANDE(1)
+        NB_BATIMENTS_BANDE = 0
+        NB_SALLES_BANDE = 0
         Do While Fichier.Position < Fichier.Length
             MAX = MAX + 1
             ReDim Preserve TSEVRAGE(MAX)

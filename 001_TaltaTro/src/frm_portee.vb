@@ -387,7 +387,7 @@ Public Class FRM_portee
             N = 1
             Do While Not Trouve And N <= 25
                 ' The first differing field in any of the 25 slots marks the litter as updated.
-                ' MODIF_PORTEE is only ever set here, never cleared.
+                ' MODIF_PORTEE is set here and cleared by the weaning screen before it opens the grid.
                 If T_portee(N) <> Enr_Portee(N) Then
                     Trouve = True
                 ElseIf T_portee.NumPuce(N) <> Enr_Portee.NumPuce(N) Then
