@@ -24,6 +24,8 @@ Public Class FRM_Adoption
     ''' </summary>
     Private Function Enregistre_ecran() As Boolean
 
+        ' Each save stores its own record in TADOPTION.
+        Enr_adoption = New TypAdoption
         ' Both numbers zero means nothing was typed, so there is nothing to save.
         If Val(NUM_lapine.Text) = 0 And Val(NUM_baby.Text) = 0 Then 'ras
             Enregistre_ecran = True
@@ -187,9 +189,9 @@ Public Class FRM_Adoption
             Refresh()
         Else
             NUM_lapine.Text = CStr(TADOPTION(Page).NumFemelle)
-            ' Mid from position 5 drops the first four characters, which is the whole prefix of
-            ' the non-rabbit layout.
-            NUM_baby.Text = Microsoft.VisualBasic.Mid(CStr(TADOPTION(Page).CodeAnimal), 5)
+            ' The young's own number is the last four digits of the code for rabbits and the last
+            ' three otherwise, as Enregistre_ecran builds it.
+            NUM_baby.Text = CStr(CInt(Microsoft.VisualBasic.Right(CStr(TADOPTION(Page).CodeAnimal), If(ESPECE = "LAPINS", 4, 3))))
             LBL_puce.Text = Trim(Str(TADOPTION(Page).NumPuce))
 
             If TADOPTION(Page).Poids = 0 Then
@@ -397,7 +399,7 @@ Public Class FRM_Adoption
 
             f = File.Open(REP_PSION & nom_fichier, FileMode.Create, FileAccess.Write)
             bw = New BinaryWriter(f)
-            For i = 0 To Nb_a
+            For i = 1 To Nb_a
                 TADOPTION(i).PutInstance(bw, i)
             Next
             bw.Close()

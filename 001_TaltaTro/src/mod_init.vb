@@ -138,7 +138,7 @@ Module Thinit
     Public TMISEBAS() As TypMise_bas
     Public TMESURE() As TypMesure
     Public TPORTEE() As Long
-    Public TADOPTION() As TypAdoption
+    Public TADOPTION(0) As TypAdoption
     Public TPESEEINT() As TypPeseeInt
     Public TSTOCK() As TypStock
     Public TIDENT() As TypPorteeDetail2

@@ -145,6 +145,12 @@ Friend Module Ui
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Controle, New Object() {New KeyEventArgs(Cle)})
     End Sub
 
+    ''' <summary>A key typed in a control: its KeyDown, then its KeyPress with the character.</summary>
+    Sub Frappe(ByVal Controle As Control, ByVal Cle As Keys, ByVal Caractere As Char)
+        Touche(Controle, Cle)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Controle, New Object() {New KeyPressEventArgs(Caractere)})
+    End Sub
+
     ''' <summary>Sets line n (from 1) of a text data file.</summary>
     Sub Ligne(ByVal Fichier As String, ByVal n As Integer, ByVal Valeur As String)
         Dim Texte() As String = Lignes(Fichier)

@@ -1,0 +1,66 @@
+Public Class AdoptionTests
+
+    Private Shared Function Adoption(ByVal Rang As Integer) As TypAdoption
+        Return TypAdoption.GetInstance(Thinit.REP_PSION & "ADOPTION.001", Rang)
+    End Function
+
+    <Fact>
+    Public Sub Adoption_enregistre_parcourt_et_supprime_les_petits_adoptes()
+        Donnees()
+        Depuis_menu(Function(m) m.MNU_adoption,
+                    Bande(1, "15/12/2026"),
+                    Sur(Of FRM_Adoption)(Sub(f)
+                                             f.NUM_lapine.Text = "101"
+                                             f.NUM_baby.Text = "25"
+                                             f.NUM_poids.Text = "60"
+                                             Frappe(f.NUM_baby, Keys.Escape, ChrW(27))
+                                         End Sub))
+        Dim Parcours As String = ""
+        Dim Deux As Integer
+        Depuis_menu(Function(m) m.MNU_adoption,
+                    Bande(1, "15/12/2026"),
+                    Sur(Of FRM_Adoption)(Sub(f)
+                                             f.NUM_lapine.Text = "101"
+                                             f.NUM_baby.Text = "26"
+                                             f.NUM_poids.Text = "55"
+                                             f.CMD_prec.PerformClick()
+                                             Parcours = f.NUM_baby.Text
+                                             f.CMD_suiv.PerformClick()
+                                             Parcours &= "/" & f.NUM_baby.Text
+                                             f.CMD_premier.PerformClick()
+                                             Parcours &= "/" & f.NUM_baby.Text
+                                             Deux = Octets("ADOPTION.001").Length
+                                             f.CMD_suppr.PerformClick()
+                                             Frappe(f.NUM_baby, Keys.Escape, ChrW(27))
+                                         End Sub),
+                    Message("Voulez-vous vraiment supprimer cette adoption ?", DialogResult.Yes))
+        Assert.Equal("25/26/25", Parcours)
+        Assert.Equal(2 * 38, Deux)
+        Assert.Equal(38, Octets("ADOPTION.001").Length)
+        Assert.Equal(101, Adoption(1).NumFemelle)
+        Assert.Equal(10026, Adoption(1).CodeAnimal)
+        Assert.Equal(55S, Adoption(1).Poids)
+        Assert.Equal(New Date(2026, 12, 15), Adoption(1).DateAdoption)
+        Assert.Contains("ADOPTION.001", Lignes("REP.TXT"))
+    End Sub
+
+    <Fact>
+    Public Sub Adoption_refuse_un_doublon_et_propose_d_abandonner_une_mere_nulle()
+        Donnees()
+        ' The same young twice on doe 101, then onto doe 0.
+        For Essai As Integer = 1 To 3
+            Dim Mere As String = If(Essai < 3, "101", "0")
+            Dim Etapes As New List(Of Etape) From {Bande(1, "15/12/2026"),
+                Sur(Of FRM_Adoption)(Sub(f)
+                                         f.NUM_lapine.Text = Mere
+                                         f.NUM_baby.Text = "25"
+                                         f.NUM_poids.Text = "60"
+                                         Frappe(f.NUM_baby, Keys.Escape, ChrW(27))
+                                     End Sub)}
+            If Essai = 2 Then Etapes.Add(Message("Cette adoption est deja enregistree !"))
+            If Essai = 3 Then Etapes.Add(Message("Le no de mere est nul, on abandonne ?", DialogResult.Yes))
+            Depuis_menu(Function(m) m.MNU_adoption, Etapes.ToArray())
+        Next
+        Assert.Equal(38, Octets("ADOPTION.001").Length)
+    End Sub
+End Class
