@@ -260,7 +260,7 @@ Dim NB_CAUSES_SORTIE As Short
 		If DEPUIS_FICHE Then
 			MNU_fiche.Enabled = False
 		Else
-			If System.IO.File.Exists("IDENT.DAT") Then
+			If System.IO.File.Exists(REP_PSION & "IDENT.DAT") Then
 				MNU_fiche.Enabled = True
 			Else
 				MNU_fiche.Enabled = False

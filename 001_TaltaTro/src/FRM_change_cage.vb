@@ -143,7 +143,7 @@ Public Class FRM_change_cage
         If DEPUIS_FICHE Then
             MNU_fiche.Enabled = False
         Else
-            If File.Exists("IDENT.DAT") Then
+            If File.Exists(REP_PSION & "IDENT.DAT") Then
                 MNU_fiche.Enabled = True
             Else
                 MNU_fiche.Enabled = False
@@ -290,6 +290,7 @@ Public Class FRM_change_cage
                     Else
                         TCHANGE_CAGE.Add(ChangeCageMod, Nothing, Rang, Nothing)
                     End If
+                    ChangeCageMod.PutInstance(REP_PSION & "CAGES.DAT", Rang)
                 End If
 
                 ' ** Contrôle s'il s'agit d'une mère en activité

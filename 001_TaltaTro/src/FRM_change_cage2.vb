@@ -38,6 +38,7 @@ Public Class FRM_change_cage2
                 ' #12/30/1899# is the zero Date and marks a cage with no change recorded.
                 ' Permute_cages and the file build use the same value.
                 EnrChange_cage.DateChangement = #12/30/1899#
+                EnrChange_cage.CodeOperateur = CODE_OPERATEUR
 
                 ' Add's third argument is Before, so the edited record goes back in at the
                 ' position it was removed from and the positions still match record numbers.
@@ -63,7 +64,7 @@ Public Class FRM_change_cage2
                 End If
                 Enr_cage = New TypChangeCage
                 ' The cage is occupied, so its occupant is swapped into the first empty cage
-                ' found. If no cage is empty, nothing changes.
+                ' found, and the typed doe takes this cage. If no cage is empty, nothing changes.
                 If EnrChange_cage.CodeAnimal <> 0 Then
                     Trouve = False
                     I = 1
@@ -76,14 +77,18 @@ Public Class FRM_change_cage2
                     Next
                     If Trouve Then
                         Permute_cages(I, Page)
+                        EnrChange_cage = CType(TCHANGE_CAGE.Item(Page), TypChangeCage)
+                    Else
+                        Return False
                     End If
-                Else
-                    EnrChange_cage.CodeAnimal = Val(Me.NUM_lapine.Text)
-                    EnrChange_cage.DateChangement = DATE_ACTIVE
-                    TCHANGE_CAGE.Remove(Page)
-                    TCHANGE_CAGE.Add(EnrChange_cage, , Page)
-                    EnrChange_cage.PutInstance(REP_PSION & "CA" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, Page)
                 End If
+                EnrChange_cage.CodeAnimal = Val(Me.NUM_lapine.Text)
+                EnrChange_cage.DateChangement = DATE_ACTIVE
+                EnrChange_cage.CodeOperateur = CODE_OPERATEUR
+                TCHANGE_CAGE.Remove(Page)
+                TCHANGE_CAGE.Add(EnrChange_cage, , Page)
+                EnrChange_cage.PutInstance(REP_PSION & "CA" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, Page)
+                Return True
             Else
                 ' The female already sits in another cage, so the two cages swap: she comes here
                 ' and this cage's occupant goes to her old cage.
@@ -140,6 +145,8 @@ Public Class FRM_change_cage2
             EnrI.DateChangement = #12/30/1899#
         End If
 
+        EnrP.CodeOperateur = CODE_OPERATEUR
+        EnrI.CodeOperateur = CODE_OPERATEUR
         ' Both records are written to the file before the collection is updated.
         EnrP.PutInstance(REP_PSION & nom_fichier, Page)
         EnrI.PutInstance(REP_PSION & nom_fichier, Rang)
@@ -303,17 +310,19 @@ Public Class FRM_change_cage2
         Rafraichir = True
     End Sub
 
-    Private Sub FRM_change_cage2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        If Asc(e.KeyChar) = 27 Then
-            Enregistre_ecran()
-            ' 6 is the Yes button's result. The directory is only updated when the user confirms
-            ' leaving.
-            If MessageBox.Show("Voulez-vous quitter ?", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = 6 Then
-                nom_fichier = "CA" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE
-                Fichier.Met_a_jour_repertoire(nom_fichier)
-                Me.Close()
-            End If
-
+    ''' <summary>
+    ''' Escape, Fermer and the close box all come here: the page is saved, and the file is listed
+    ''' for sending once the user confirms leaving.
+    ''' </summary>
+    Private Sub FRM_change_cage2_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Enregistre_ecran()
+        ' 6 is the Yes button's result. The directory is only updated when the user confirms
+        ' leaving.
+        If MessageBox.Show("Voulez-vous quitter ?", "", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = 6 Then
+            nom_fichier = "CA" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE
+            Fichier.Met_a_jour_repertoire(nom_fichier)
+        Else
+            e.Cancel = True
         End If
     End Sub
 

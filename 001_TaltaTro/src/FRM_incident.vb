@@ -158,7 +158,7 @@ Public Class FRM_incident
         If DEPUIS_FICHE Then
             Me.MNU_fiche.Enabled = False
         Else
-            If System.IO.File.Exists("IDENT.DAT") Then
+            If System.IO.File.Exists(REP_PSION & "IDENT.DAT") Then
                 Me.MNU_fiche.Enabled = True
             Else
                 Me.MNU_fiche.Enabled = False

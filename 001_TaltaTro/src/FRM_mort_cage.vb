@@ -29,6 +29,7 @@ Public Class FRM_mort_cage
                 TMORTCAGE(Page).Maj = 1
             End If
             TMORTCAGE(Page).NbMorts = CShort(Val(NUM_morts.Text))
+            TMORTCAGE(Page).CodeOperateur = CODE_OPERATEUR
             ' The record at index Page is written back to the file on every save, changed or not.
             TMORTCAGE(Page).PutInstance(REP_PSION & nom_fichier, Page)
         End If
@@ -248,6 +249,16 @@ Public Class FRM_mort_cage
             ' PROVENANCE is set after the dialog returns, back to the value this screen sets in
             ' Load.
             PROVENANCE = "MORTCAGE"
+        End If
+    End Sub
+
+    Private Sub MNU_sortie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MNU_sortie.Click
+        Dim Saisie As New FRM_sortie
+
+        If Val(NUM_lapine.Text) <> 0 Then
+            Saisie.NUM_lapine.Text = NUM_lapine.Text
+            UNE_SEULE_SAISIE = True
+            Saisie.ShowDialog()
         End If
     End Sub
 

@@ -111,20 +111,20 @@ Public Class SailliePalpationTests
     Public Sub Palpation_fleche_droite_sur_la_derniere_mere_reste_sur_la_page()
         Donnees()
         Ligne("OPTIONS.DAT", 5, "Faux")
-        Dim Mere As String = ""
+        Dim Titre As String = ""
         Depuis_menu(Function(m) m.MNU_palpation,
                     Bande(1, "15/01/2026"),
                     Sur(Of FRM_palpation)(Sub(f)
-                                              For i As Integer = 1 To 3
+                                              While f.CMD_suivant.Visible
                                                   f.CMD_suivant.PerformClick()
-                                              Next
+                                              End While
                                               f.CHO_resultat.SelectedIndex = 1
                                               Touche(f.TBX_resultat, Keys.Right)
-                                              Mere = f.NUM_lapine.Text
+                                              Titre = f.LBL_titre_form.Text
                                               f.CMD_fermer.PerformClick()
                                           End Sub),
                     Message("Voulez-vous quitter ?", DialogResult.Yes))
-        Assert.Equal("104", Mere)
+        Assert.EndsWith("Cage 5", Titre)
     End Sub
 
     <Fact>
