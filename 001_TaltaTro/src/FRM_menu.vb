@@ -623,6 +623,21 @@ Partial Public Class FRM_menu
         End If
 
     End Sub
+    ''' <summary>
+    ''' The weighing of identified young, as in the identified-litter branch of Mere > Pesee.
+    ''' </summary>
+    Private Sub MNU_pesee_int_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MNU_pesee_int.Click
+        Dim Numero_bande As FRM_saisie_num_bande
+        Dim Pesee_int As FRM_pesee_int
+        Numero_bande = New FRM_saisie_num_bande
+        Numero_bande.Tag = "PI"
+        Numero_bande.ShowDialog()
+        If NO_BANDE_ACTIVE <> "" Then
+            Pesee_int = New FRM_pesee_int
+            Pesee_int.ShowDialog()
+        End If
+    End Sub
+
     Private Sub MNU_APropos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MNU_APropos.Click
         Dim APropos As FRM_APropos
         APropos = New FRM_APropos

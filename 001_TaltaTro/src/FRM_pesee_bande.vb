@@ -12,8 +12,8 @@ Public Class FRM_pesee_bande
         If ESPECE = "PORCS" Then
             ' For pigs the field is in kilograms and the record holds whole grams, so "1.25" is
             ' stored as 1250. Other species store the entered value unchanged.
-            TMESURE(Page).PoidsFemelle = CInt(Val(NUM_poids_lapine.Text) * 1000)
-            TMESURE(Page).PoidsPortee = CInt(Val(NUM_poids_portee.Text) * 1000)
+            TMESURE(Page).PoidsFemelle = CInt(Convertit_nombre("0" & NUM_poids_lapine.Text) * 1000)
+            TMESURE(Page).PoidsPortee = CInt(Convertit_nombre("0" & NUM_poids_portee.Text) * 1000)
         Else
             TMESURE(Page).PoidsFemelle = CInt(Val(NUM_poids_lapine.Text))
             TMESURE(Page).PoidsPortee = CInt(Val(NUM_poids_portee.Text))

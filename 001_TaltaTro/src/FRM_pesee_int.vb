@@ -3,7 +3,7 @@ Public Class FRM_pesee_int
     'variables du module
     Dim Page As Int16
     Dim Nb_P As Int16
-    Dim Enr_pesee_int As TypPeseeInt
+    Dim Enr_pesee_int As New TypPeseeInt
     Dim nom_fichier As String
 
     Private Sub Enregistre_ecran()
@@ -157,6 +157,8 @@ Public Class FRM_pesee_int
 
         Dim INFO As System.IO.FileInfo
 
+        ' The weight on screen is saved as when Escape closes the screen.
+        Enregistre_ecran()
         If System.IO.File.Exists(Thinit.REP_PSION & nom_fichier) Then
             INFO = New System.IO.FileInfo(Thinit.REP_PSION & nom_fichier)
             ' A file with no records is deleted and removed from the directory. Otherwise the
