@@ -28,8 +28,9 @@ Public Class FRM_stock
 
     Private Sub Enregistre_ecran()
         Dim ErSTOCK As Boolean, nomFichier As String
-        ' An empty quantity saves nothing, even when the silo or the option has changed.
-        If NUM_stock.Text = "" Then Exit Sub
+        ' An empty quantity saves nothing, even when the silo or the option has changed, and
+        ' neither does a new entry (Page 0) until Valider gives it its place in the file.
+        If NUM_stock.Text = "" Or Page = 0 Then Exit Sub
         ErSTOCK = False
         If TSTOCK(Page) Is Nothing Then
             ErSTOCK = True

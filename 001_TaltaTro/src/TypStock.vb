@@ -15,9 +15,8 @@ Public Class TypStock
          _stock = 0
 
      End Sub
-    Public Sub New(ByVal codeSilo As String, ByVal ouverture As Boolean, ByVal stock As Integer)
+    Public Sub New(ByVal codeSilo As String, ByVal ouverture As Short, ByVal stock As Integer)
         _codeSilo = codeSilo
-        ' Under Option Strict Off a Boolean stored in a Short becomes -1 for True and 0 for False.
         _ouverture = ouverture
         _stock = stock
     End Sub
@@ -99,8 +98,6 @@ Public Class TypStock
         S = Trim(S)
         ouverture = br.ReadInt16
         stock = br.ReadInt32
-        ' ouverture passes through the Boolean parameter, so any non-zero stored value comes back
-        ' as -1.
         nouvelInstanceTypStock = New TypStock(S, ouverture, stock)
         GetInstance = nouvelInstanceTypStock
     End Function
