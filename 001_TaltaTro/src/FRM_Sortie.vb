@@ -150,7 +150,7 @@ Dim NB_CAUSES_SORTIE As Short
 
         ' TYPE_SORTIE holds the type code whose causes are loaded, so the file is only reread when
         ' that changes. Load resets it to -1 so the first call always reads.
-        If Forme.CBX_type_sortie.SelectedIndex <> TYPE_SORTIE Then 
+        If Val(Mid(Forme.CBX_type_sortie.Text, 1, 1)) - 1 <> TYPE_SORTIE Then 
             Dim TEXTE As String
             TEXTE = Mid(Forme.CBX_type_sortie.Text, 1, 1)
             Select Case TEXTE
@@ -574,8 +574,9 @@ Dim NB_CAUSES_SORTIE As Short
 	        TSORTIE(Rang).CauseSortie = CShort(CType(CBX_cause.SelectedItem, ItemData).Value)
 	        TSORTIE(Rang).DateSortie = ChaineToDate(DAT_date_sortie.Text)
 
-	        ' Cleared fields give Val 0, so building, room and cage are stored as 0.
-	        If Mid(CBX_type_sortie.SelectedItem, 1, 1) = "2" Or SORTIE_AUTOMATIQUE_REFORME Or SORTIE_AUTOMATIQUE_ELIMINE Then
+	        ' The location is cleared when it is hidden (Met_a_jour_ecran's test); cleared fields
+	        ' give Val 0, so building, room and cage are stored as 0.
+	        If Mid(CBX_type_sortie.Text, 1, 1) = "1" And SORTIE_AUTOMATIQUE_REFORME Or Mid(CBX_type_sortie.Text, 1, 1) = "3" And SORTIE_AUTOMATIQUE_ELIMINE Or Mid(CBX_type_sortie.Text, 1, 1) = "2" And SORTIE_AUTOMATIQUE_MORT Then
 
 	            NUM_batiment.Text = ""
 	            NUM_salle.Text = ""
@@ -608,7 +609,7 @@ Dim NB_CAUSES_SORTIE As Short
 	                End Select
 	                Record.CauseSortiePrincipale = CShort(CType(CBX_cause.SelectedItem, ItemData).Value)
 
-	                Record.PutInstance(REP_PSION + "IDENT.DAT", Rang)
+	                Record.PutInstance(REP_PSION + "IDENT.DAT", CInt(IDX_ident(Rang).Rang))
 
 	            End If
 	        End If
@@ -671,7 +672,7 @@ Dim NB_CAUSES_SORTIE As Short
                     ' record.
                     Record.DateSortie = fromOldDate(0)
                     Record.CauseSortie = 0
-                    Record.PutInstance(REP_PSION + "IDENT.DAT", I)
+                    Record.PutInstance(REP_PSION + "IDENT.DAT", CInt(IDX_ident(I).Rang))
 
                 End If
 

@@ -289,6 +289,7 @@ Public Class FRM_entree
             Else
                 TENTREE(MAX_EN).Noyau_GP = 0
             End If
+            TENTREE(MAX_EN).CodeOp = CODE_OPERATEUR
             ' A new entry is written at its slot MAX_EN, the same index just added to the array.
             TENTREE(MAX_EN).PutInstance(REP_PSION & "ENTREES.DAT", MAX_EN)
         Else

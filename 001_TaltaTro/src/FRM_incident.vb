@@ -429,7 +429,7 @@ Public Class FRM_incident
                     If Trouve Then
                         Dim Rang_date As Short = Rang2
                         If Me.Tag = "AJOUT" Then
-                            For Rang2 = 0 To Rang + 1 Step -1
+                            For Rang2 = 9 To Rang_date + 1 Step -1
                                 Lapine(Rang2) = Lapine(Rang2 - 1)
                                 Lapine.NumeroIncident(Rang2) = Lapine.NumeroIncident(Rang2 - 1)
                             Next

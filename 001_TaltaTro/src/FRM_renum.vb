@@ -14,7 +14,7 @@ Public Class FRM_renum
         End If
     End Sub
 
-    Private Sub Renum_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles NUM_lapine.KeyDown, NUM_new.KeyDown, MyBase.KeyDown
+    Private Sub Renum_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles NUM_lapine.KeyDown, MyBase.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 Controle_precedent(CType(sender, Control))
@@ -67,7 +67,7 @@ Public Class FRM_renum
         End If
     End Sub
 
-    Private Sub NUM_new_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub NUM_new_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles NUM_new.KeyDown
         If e.KeyCode = Keys.Enter Then
             CMD_valider_Click(sender, e)
             e.Handled = True

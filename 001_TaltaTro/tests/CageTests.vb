@@ -70,11 +70,11 @@ Public Class CageTests
 
     <Fact>
     Public Sub Cage_de_mere_enregistre_le_changement_et_met_sa_fiche_a_jour()
-        Dim Dossier As String = Donnees()
-        Dim Fiche As Boolean
+        Donnees()
+        Dim Menu_fiche As Boolean
         Depuis_menu(Function(m) m.MNU_cage_mere,
                     Sur(Of FRM_change_cage)(Sub(f)
-                                                Fiche = f.MNU_fiche.Enabled
+                                                Menu_fiche = f.MNU_fiche.Enabled
                                                 f.NUM_lapine.Text = "101"
                                                 f.NUM_salle.Text = "3"
                                                 f.CMD_valider.PerformClick()
@@ -88,12 +88,12 @@ Public Class CageTests
                     Message("Tout est correct ?", DialogResult.Yes),
                     Message("La salle et la cage doivent etre renseignees !"),
                     Message("Tout est correct ?", DialogResult.Yes))
-        Assert.True(Fiche)
+        Assert.True(Menu_fiche)
         Dim Changement As TypChangeCage = TypChangeCage.GetInstance(Thinit.REP_PSION & "CAGES.DAT", 1)
         Assert.Equal(20, Octets("CAGES.DAT").Length)
         Assert.Equal(102, Changement.CodeAnimal)
         Assert.Equal(7S, Changement.NumCage)
-        Assert.Equal(7S, TypFicheMere.GetInstance(Dossier & "IDENT.DAT", 2).NumCage)
+        Assert.Equal(7S, Fiche(102).NumCage)
         Assert.Contains("CAGES.DAT", Lignes("REP.TXT"))
     End Sub
 

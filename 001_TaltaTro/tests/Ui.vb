@@ -158,6 +158,15 @@ Friend Module Ui
         File.WriteAllLines(Thinit.REP_PSION.Replace("\", "/") & Fichier, Texte)
     End Sub
 
+    ''' <summary>The card of a doe in IDENT.DAT, whatever its place in the file.</summary>
+    Function Fiche(ByVal Mere As Integer) As TypFicheMere
+        Dim Nom As String = Thinit.REP_PSION & "IDENT.DAT"
+        For Rang As Integer = 1 To CInt(Octets("IDENT.DAT").Length \ 136)
+            If TypFicheMere.GetInstance(Nom, Rang).NumFemelle = Mere Then Return TypFicheMere.GetInstance(Nom, Rang)
+        Next
+        Return Nothing
+    End Function
+
     Function Octets(ByVal Fichier As String) As Byte()
         Return File.ReadAllBytes(Thinit.REP_PSION.Replace("\", "/") & Fichier)
     End Function
