@@ -163,7 +163,7 @@ Partial Public Class FRM_identification_petit
 		
 		'si PETITS.xxx n'existe pas (la bande est nouvelle)
 		If System.IO.File.Exists(REP_PSION & nom_fichier) = False Then
-			fs = File.Open(REP_PSION & "BANDE" & NO_BANDE_ACTIVE, FileMode.Open, FileAccess.Read)
+			fs = File.Open(REP_PSION & "BANDE" & NO_BANDE_ACTIVE & ".DAT", FileMode.Open, FileAccess.Read)
 			BinRead = New BinaryReader(fs)
 			
 			fs2 = File.Open(REP_PSION & nom_fichier, FileMode.Create, FileAccess.Write)
@@ -374,7 +374,7 @@ Partial Public Class FRM_identification_petit
 			Dim FOUND As Boolean = False
 			Dim i As Short = 1
 			' Linear search from page 1. If a mother appears twice, the first page wins.
-			While (Not FOUND) And i <= MAX
+			While (Not FOUND) And i <= MAX_ID
 				If TIDENT(i).NumFemelle = newpage Then
 					FOUND = True
 				Else

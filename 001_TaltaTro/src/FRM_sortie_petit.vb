@@ -154,7 +154,7 @@ Public Class FRM_sortie_petit
 
             ' Returns the position of the cause in the combo, or -1 when it is not found. The
             ' caller leaves the selection as it is on -1.
-            If CBX_cause.Items(i) = Cause Then
+            If CType(CBX_cause.Items(i), ItemData).Value = Cause Then
                 iRang = i
             Else
                 i = i + 1
@@ -211,9 +211,11 @@ Public Class FRM_sortie_petit
         Dim F As BinaryWriter
         Dim I As Short, FISe As IO.FileInfo
 
+        ' The exit of the young on screen is saved first, as the Escape key's comment says.
+        If Val(NUM_petit.Text) <> 0 Then Enregistre_ecran()
         ' Every record from 1 to MAX_SOp is written out; PutInstance is given the 1-based record
         ' number.
-        F = New BinaryWriter(File.Open(REP_PSION & "SORTIESP.DAT", FileMode.OpenOrCreate, FileAccess.Write))
+        F = New BinaryWriter(File.Open(REP_PSION & "SORTIESP.DAT", FileMode.Create, FileAccess.Write))
 
         For I = 1 To MAX_SOp
             TSORTIEP(I).PutInstance(F, I)
@@ -308,7 +310,10 @@ Public Class FRM_sortie_petit
 
         End If
 
+        Dim Petit As String = NUM_petit.Text
         Prepare_ecran()
+        ' A young handed over by the litter grid stays on screen.
+        If Val(Petit) <> 0 Then NUM_petit.Text = Petit
 
         DAT_sortie.Text = Date.Now
 

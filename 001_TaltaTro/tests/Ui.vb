@@ -29,6 +29,7 @@ Friend Module Ui
         Thinit.REP_PSION = Dossier.Replace("/", "\") & "\"
         ' As at a fresh start of the program.
         Thinit.CODE_OPERATEUR = 0
+        Thinit.MAX = 0
         Thinit.RIEN = False
         Return Dossier & "/"
     End Function
