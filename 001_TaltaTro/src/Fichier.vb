@@ -880,7 +880,7 @@ Module Fichier
         Dim Fichier As System.IO.FileStream
         Dim Ecrivain As System.IO.StreamWriter
 
-        Fichier = System.IO.File.Open(REP_PSION & "OPTIONS.DAT", IO.FileMode.Open, IO.FileAccess.Write)
+        Fichier = System.IO.File.Open(REP_PSION & "OPTIONS.DAT", IO.FileMode.Create, IO.FileAccess.Write)
         Ecrivain = New System.IO.StreamWriter(Fichier)
 
         Ecrivain.WriteLine(LONGUEUR_CODE_BANDE)
@@ -1907,7 +1907,7 @@ Module Fichier
             End If
         Next
 
-        If UBound(FichierASuppr) > 0 Then
+        If NbFichierASuppr > 0 Then
             Fait = False
             ' Automatic deletion never asks. Otherwise the question is asked only when some file
             ' is not a PETITS, PUCES, LCAGES, LSALLES or SB file.
@@ -2980,6 +2980,8 @@ Module Fichier
         Dim Cpt As Integer = 0
 
         ReDim TBALANCE(0)
+        ' Slot 0 is "_Aucune", the first choice of FRM_Balance; it keeps the settings in force.
+        TBALANCE(0) = New TypBalance("_Aucune", LONGUEUR_MESSAGE_BALANCE, LONGUEUR_MESSAGE_BALANCE_INSTABLE, VITESSE_BALANCE, NB_BITS_BALANCE, CChar(PARITE_BALANCE & " "), NB_STOPS_BALANCE, PESEE_EN_KG, RECUP_AUTO, PORTEE_MAX, " "c)
 
         If System.IO.File.Exists(REP_PSION & "LSTBALAN.DAT") Then
             Fichier = System.IO.File.Open(REP_PSION & "LSTBALAN.DAT", IO.FileMode.Open, IO.FileAccess.Read)

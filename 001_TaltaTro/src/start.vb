@@ -59,7 +59,8 @@ Public Module Start
 
                 End If
 
-                histo = fromOldDate(Convertit_nombre(lecture))
+                ' The day count keeps the time of day, which fromOldDate would drop.
+                histo = fromOldDate(0).AddDays(Convertit_nombre(lecture))
 
                 stream_acl.Close()
 

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Threading
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -66,9 +63,10 @@ Friend Module Ui
                     Sub()
                         If Application.OpenForms.Count = 0 Then Exit Sub
                         Dim Dessus As Form = Application.OpenForms(Application.OpenForms.Count - 1)
-                        ' Shown and activated: several screens do their set-up in Activated.
-                        If Not Dessus.Visible OrElse Form.ActiveForm IsNot Dessus Then Exit Sub
                         Dim Texte As String = Texte_message(Dessus)
+                        ' Shown, and activated unless it is a message box: several screens do their
+                        ' set-up in Activated.
+                        If Not Dessus.Visible OrElse (Texte Is Nothing AndAlso Form.ActiveForm IsNot Dessus) Then Exit Sub
                         If Texte IsNot Nothing AndAlso Dessus IsNot Vu Then Messages.Add(Texte)
                         Vu = Dessus
                         If Suivante >= Etapes.Length Then Exit Sub
@@ -98,6 +96,10 @@ Friend Module Ui
                 End Try
                 Minuteur.Stop()
                 RemoveHandler Application.ThreadException, Gestion
+                ' Forms this thread leaves behind, hidden default instances included, go with it.
+                For Each Reste As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not Reste.InvokeRequired Then Reste.Dispose()
+                Next
             End Sub)
         Messages.Clear()
         Fil.SetApartmentState(ApartmentState.STA)

@@ -1,5 +1,3 @@
-Imports System.Diagnostics
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>

@@ -1,0 +1,80 @@
+Public Class OptionsTests
+
+    <Fact>
+    Public Sub Supprimer_une_bande_efface_ses_fichiers_meme_un_seul()
+        Dim Dossier As String = Donnees()
+        Depuis_menu(Function(m) m.MNU_supprimer_bande,
+                    Sur(Of FRM_supprimer_bande)(Sub(f)
+                                                    f.CMD_supprimer.PerformClick()
+                                                    f.CBX_bande.SelectedIndex = 3
+                                                    f.CMD_supprimer.PerformClick()
+                                                    f.CMD_abandon.PerformClick()
+                                                End Sub),
+                    Message("Commencez par choisir une bande !"),
+                    Message("On efface la bande 12 ?", DialogResult.Yes),
+                    Message("Des fichiers sont presents pour cette bande", DialogResult.Yes),
+                    Message("Suppression effectuee !"))
+        Assert.False(File.Exists(Dossier & "CENG012.DAT"))
+        Assert.Equal(3 * 7, Lignes("BANDES.DAT").Length)
+        Assert.Equal(3S, Thinit.NBR_BANDES)
+    End Sub
+
+    <Fact>
+    Public Sub Effacer_fiches_supprime_les_fiches_et_leurs_index()
+        Dim Dossier As String = Donnees()
+        Depuis_menu(Function(m) m.MNU_effacer_fiches,
+                    Message("Etes-vous sur de vouloir effacer toutes les fiches ?", DialogResult.Yes),
+                    Message("Ok, les fiches sont supprimees !"))
+        For Each Nom As String In {"PORTEE.DAT", "IDENT.DAT", "PORTEE.IDX", "IDENT.IDX"}
+            Assert.False(File.Exists(Dossier & Nom), Nom)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Balance_enregistre_le_modele_choisi_ou_aucune()
+        Donnees()
+        For Each Modele As Integer In {2, 0}
+            Depuis_menu(Function(m) m.MNU_balance,
+                        Sur(Of FRM_Balance)(Sub(f)
+                                                f.CBX_modele.SelectedIndex = Modele
+                                                f.BUT_valider.PerformClick()
+                                            End Sub))
+            If Modele = 2 Then
+                Assert.Equal(New String() {"BAL2", "12", "12", "4800", "7", "E", "2", "0", "30"}, Lignes("OPTIONS.DAT").Skip(52).Take(9).ToArray())
+            End If
+        Next
+        Assert.Equal("_Aucune", Lignes("OPTIONS.DAT")(52))
+        Assert.Equal(79, Lignes("OPTIONS.DAT").Length)
+    End Sub
+
+    <Fact>
+    Public Sub Calculette_et_a_propos()
+        Donnees()
+        Dim Resultat As String = "", Version As String = ""
+        Depuis_menu(Function(m) m.MNU_calculette,
+                    Sur(Of Calc)(Sub(f)
+                                     For Each Touche As Button In {f.BUT_1, f.BUT_2, f.BUT_plus, f.BUT_5, f.BUT_egal}
+                                         Touche.PerformClick()
+                                     Next
+                                     Resultat = f.LBL_result.Text
+                                     f.Close()
+                                 End Sub))
+        Depuis_menu(Function(m) m.MNU_APropos,
+                    Sur(Of FRM_APropos)(Sub(f)
+                                            Version = f.LAB_version.Text
+                                            f.CMD_fermer.PerformClick()
+                                        End Sub))
+        Assert.Equal("17", Resultat.Trim())
+        Assert.Contains("Version 1.2.0", Version)
+    End Sub
+
+    <Fact>
+    Public Sub Un_second_demarrage_dans_les_30_secondes_est_refuse()
+        Dim Dossier As String = Donnees()
+        File.WriteAllText("/My Documents/CHEMIN.DAT", Thinit.REP_PSION & vbCrLf)
+        Dim Verrou As String = "OCCUPE" & vbCrLf & CStr(toOldDate(Now.AddSeconds(-5))) & vbCrLf
+        File.WriteAllText(Dossier & "TALTEVEL.ACT", Verrou)
+        Jouer(Sub() Start.Main())
+        Assert.Equal(Verrou, File.ReadAllText(Dossier & "TALTEVEL.ACT"))
+    End Sub
+End Class
