@@ -74,7 +74,13 @@ Public Class OptionsTests
         File.WriteAllText("/My Documents/CHEMIN.DAT", Thinit.REP_PSION & vbCrLf)
         Dim Verrou As String = "OCCUPE" & vbCrLf & CStr(toOldDate(Now.AddSeconds(-5))) & vbCrLf
         File.WriteAllText(Dossier & "TALTEVEL.ACT", Verrou)
-        Jouer(Sub() Start.Main())
+        ' Started as its own process, as a second start is: its Application.Exit stays there.
+        Dim Info As New Diagnostics.ProcessStartInfo("mono", "TaltaTro.exe") With {.WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False}
+        Using Programme As Diagnostics.Process = Diagnostics.Process.Start(Info)
+            Dim Refuse As Boolean = Programme.WaitForExit(20000)
+            If Not Refuse Then Programme.Kill()
+            Assert.True(Refuse, "le second demarrage n'est pas refuse")
+        End Using
         Assert.Equal(Verrou, File.ReadAllText(Dossier & "TALTEVEL.ACT"))
     End Sub
 End Class
