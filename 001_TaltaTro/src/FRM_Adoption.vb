@@ -509,7 +509,9 @@ Public Class FRM_Adoption
                 Case Keys.F2
                     Calc.ShowDialog()
                 Case Keys.Escape
-                    Me.Close()
+                    ' As in the fields' KeyPress: the screen is saved or abandoned first. The
+                    ' KeyPress never comes once the form has closed.
+                    If Enregistre_ecran() Then Me.Close()
             End Select
         End If
     End Sub

@@ -13,7 +13,7 @@ Public Class AdoptionTests
                                              f.NUM_lapine.Text = "101"
                                              f.NUM_baby.Text = "25"
                                              f.NUM_poids.Text = "60"
-                                             Frappe(f.NUM_baby, Keys.Escape, ChrW(27))
+                                             Touche(f.NUM_baby, Keys.Escape)
                                          End Sub))
         Dim Parcours As String = ""
         Dim Deux As Integer
@@ -31,7 +31,7 @@ Public Class AdoptionTests
                                              Parcours &= "/" & f.NUM_baby.Text
                                              Deux = Octets("ADOPTION.001").Length
                                              f.CMD_suppr.PerformClick()
-                                             Frappe(f.NUM_baby, Keys.Escape, ChrW(27))
+                                             Touche(f.NUM_baby, Keys.Escape)
                                          End Sub),
                     Message("Voulez-vous vraiment supprimer cette adoption ?", DialogResult.Yes))
         Assert.Equal("25/26/25", Parcours)
@@ -55,9 +55,15 @@ Public Class AdoptionTests
                                          f.NUM_lapine.Text = Mere
                                          f.NUM_baby.Text = "25"
                                          f.NUM_poids.Text = "60"
-                                         Frappe(f.NUM_baby, Keys.Escape, ChrW(27))
+                                         Touche(f.NUM_baby, Keys.Escape)
                                      End Sub)}
-            If Essai = 2 Then Etapes.Add(Message("Cette adoption est deja enregistree !"))
+            If Essai = 2 Then
+                Etapes.Add(Message("Cette adoption est deja enregistree !"))
+                Etapes.Add(Sur(Of FRM_Adoption)(Sub(f)
+                                                    f.NUM_baby.Text = "0"
+                                                    Touche(f.NUM_baby, Keys.Escape)
+                                                End Sub))
+            End If
             If Essai = 3 Then Etapes.Add(Message("Le no de mere est nul, on abandonne ?", DialogResult.Yes))
             Depuis_menu(Function(m) m.MNU_adoption, Etapes.ToArray())
         Next
