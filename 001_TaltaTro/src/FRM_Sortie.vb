@@ -574,9 +574,9 @@ Dim NB_CAUSES_SORTIE As Short
 	        TSORTIE(Rang).CauseSortie = CShort(CType(CBX_cause.SelectedItem, ItemData).Value)
 	        TSORTIE(Rang).DateSortie = ChaineToDate(DAT_date_sortie.Text)
 
-	        ' The location is cleared when it is hidden (Met_a_jour_ecran's test); cleared fields
-	        ' give Val 0, so building, room and cage are stored as 0.
-	        If Mid(CBX_type_sortie.Text, 1, 1) = "1" And SORTIE_AUTOMATIQUE_REFORME Or Mid(CBX_type_sortie.Text, 1, 1) = "3" And SORTIE_AUTOMATIQUE_ELIMINE Or Mid(CBX_type_sortie.Text, 1, 1) = "2" And SORTIE_AUTOMATIQUE_MORT Then
+	        ' The location is cleared when Met_a_jour_ecran has hidden it; cleared fields give Val
+	        ' 0, so building, room and cage are stored as 0.
+	        If Not NUM_cage.Visible Then
 
 	            NUM_batiment.Text = ""
 	            NUM_salle.Text = ""
