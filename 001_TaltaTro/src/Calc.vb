@@ -175,7 +175,7 @@ Partial Public Class Calc
     ''' <summary>
     ''' Buttons are also listed because the focused button, not the form, receives key presses.
     ''' </summary>
-    Private Sub Calc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown, BUT_8.KeyDown, BUT_9.KeyDown, BUT_7.KeyDown, BUT_6.KeyDown, BUT_5.KeyDown, BUT_4.KeyDown, BUT_3.KeyDown, BUT_2.KeyDown, BUT_1.KeyDown, BUT_clear.KeyDown, BUT_divise.KeyDown, BUT_0.KeyDown, BUT_moins.KeyDown, BUT_fois.KeyDown, BUT_egal.KeyDown, BUT_plus.KeyDown
+    Private Sub Calc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown, BUT_8.KeyDown, BUT_9.KeyDown, BUT_7.KeyDown, BUT_6.KeyDown, BUT_5.KeyDown, BUT_4.KeyDown, BUT_3.KeyDown, BUT_2.KeyDown, BUT_1.KeyDown, BUT_clear.KeyDown, BUT_divise.KeyDown, BUT_0.KeyDown, BUT_moins.KeyDown, BUT_fois.KeyDown, BUT_egal.KeyDown, BUT_plus.KeyDown, BUT_point.KeyDown
         Select Case CType(e.KeyCode, Integer)
             Case Keys.Escape
                 Me.Close()

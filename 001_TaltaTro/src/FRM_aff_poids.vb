@@ -1,5 +1,13 @@
 Public Class FRM_aff_poids
 
+    Public Sub New()
+        MyBase.New()
+
+        'Cet appel est requis par le Concepteur Windows Form.
+        InitializeComponent()
+
+    End Sub
+
     Private Sub BUT_abandon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BUT_abandon.Click
         NUM_poids.Text = ""
         Me.Close()

@@ -624,7 +624,8 @@ Partial Public Class FRM_menu
 
     End Sub
     ''' <summary>
-    ''' The weighing of identified young, as in the identified-litter branch of Mere > Pesee.
+    ''' The weighing of identified young, as in the identified-litter branch of Mere > Pesee: a band
+    ''' without identified litters has no young to weigh.
     ''' </summary>
     Private Sub MNU_pesee_int_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MNU_pesee_int.Click
         Dim Numero_bande As FRM_saisie_num_bande
@@ -632,7 +633,9 @@ Partial Public Class FRM_menu
         Numero_bande = New FRM_saisie_num_bande
         Numero_bande.Tag = "PI"
         Numero_bande.ShowDialog()
-        If NO_BANDE_ACTIVE <> "" Then
+        If NO_BANDE_ACTIVE <> "" AndAlso IDENTIFICATION_PORTEE(RANG_BANDE_ACTIVE) = 0 Then
+            MessageBox.Show("Pas de petits identifies dans cette bande !")
+        ElseIf NO_BANDE_ACTIVE <> "" Then
             Pesee_int = New FRM_pesee_int
             Pesee_int.ShowDialog()
         End If

@@ -45,6 +45,15 @@ Public Class FRM_saisie_num_bande
     Private Sub CMD_valider_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMD_valider.Click
         If CBX_bande.SelectedIndex < 0 Then MessageBox.Show("Commencez par choisir une bande !") : Exit Sub
         If Not Est_une_date(DAT_date.Text) Then MessageBox.Show("Date incoherente !") : Exit Sub
+        Dim Code As String = Renvoie_code_bande_3_car(NO_BANDE(CBX_bande.SelectedIndex + 1))
+        ' Only the weighings of the band and of the gilts, and the stocks, do without the band's
+        ' does (a band of fattening cages has none); Mort cage also reads the band's cage list.
+        Select Case CStr(Me.Tag)
+            Case "PO", "PP", "ST"
+            Case Else
+                If Not File.Exists(REP_PSION & "BANDE" & Code & ".DAT") Then MessageBox.Show("Fichier BANDE" & Code & ".DAT manquant !") : Exit Sub
+                If CStr(Me.Tag) = "MC" And Not File.Exists(REP_PSION & "LCAGES." & Code) Then MessageBox.Show("Fichier LCAGES." & Code & " manquant !") : Exit Sub
+        End Select
 
         RANG_BANDE_ACTIVE = CBX_bande.SelectedIndex + 1
         NO_BANDE_ACTIVE = Renvoie_code_bande_3_car(NO_BANDE(RANG_BANDE_ACTIVE))

@@ -39,6 +39,17 @@ Public Class MenuTests
     End Sub
 
     <Fact>
+    Public Sub Le_choix_de_bande_refuse_une_bande_sans_lapines_et_reste_ouvert()
+        Dim Dossier As String = Donnees()
+        Depuis_menu(Function(m) m.MNU_mort_jour,
+                    Bande(4, "15/12/2026"),
+                    Message("Fichier BANDE012.DAT manquant !"),
+                    Sur(Of FRM_saisie_num_bande)(Sub(f) f.CMD_abandon.PerformClick()))
+        Assert.False(File.Exists(Dossier & "MJ.012"))
+        Assert.Equal("", Thinit.NO_BANDE_ACTIVE)
+    End Sub
+
+    <Fact>
     Public Sub La_liste_des_fichiers_a_envoyer_perd_le_nom_retire()
         Dim Dossier As String = Donnees()
         File.WriteAllText(Dossier & "A.DAT", "x")

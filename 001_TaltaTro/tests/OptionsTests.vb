@@ -53,8 +53,13 @@ Public Class OptionsTests
         Dim Resultat As String = "", Version As String = ""
         Depuis_menu(Function(m) m.MNU_calculette,
                     Sur(Of Calc)(Sub(f)
-                                     For Each Touche As Button In {f.BUT_1, f.BUT_2, f.BUT_plus, f.BUT_5, f.BUT_egal}
-                                         Touche.PerformClick()
+                                     For Each Bouton As Button In {f.BUT_1, f.BUT_2, f.BUT_point}
+                                         Bouton.PerformClick()
+                                     Next
+                                     ' Typed while the "." button has the focus.
+                                     Touche(f.BUT_point, Keys.D5)
+                                     For Each Bouton As Button In {f.BUT_plus, f.BUT_5, f.BUT_egal}
+                                         Bouton.PerformClick()
                                      Next
                                      Resultat = f.LBL_result.Text
                                      f.Close()
@@ -64,8 +69,20 @@ Public Class OptionsTests
                                             Version = f.LAB_version.Text
                                             f.CMD_fermer.PerformClick()
                                         End Sub))
-        Assert.Equal("17", Resultat.Trim())
+        Assert.Equal("17,5", Resultat.Trim())
         Assert.Contains("Version 1.2.0", Version)
+    End Sub
+
+    <Fact>
+    Public Sub Test_balance_s_ouvre_et_revient_au_menu()
+        Donnees()
+        Dim Ouvert As Boolean
+        Depuis_menu(Function(m) m.MNU_test_balance,
+                    Sur(Of FRM_aff_poids)(Sub(f)
+                                              Ouvert = f.NUM_poids.Visible
+                                              f.BUT_abandon.PerformClick()
+                                          End Sub))
+        Assert.True(Ouvert)
     End Sub
 
     <Fact>

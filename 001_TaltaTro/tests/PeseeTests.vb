@@ -82,6 +82,15 @@ Public Class PeseeTests
     End Sub
 
     <Fact>
+    Public Sub Pesee_de_petits_refusee_a_une_bande_sans_petits_identifies()
+        Dim Dossier As String = Donnees()
+        Depuis_menu(Function(m) m.MNU_pesee_int,
+                    Bande(1, "15/12/2026"),
+                    Message("Pas de petits identifies dans cette bande !"))
+        Assert.Empty(Directory.GetFiles(Dossier, "PI*"))
+    End Sub
+
+    <Fact>
     Public Sub Pesee_bande_en_vente_pese_les_petits_de_la_liste()
         Donnees()
         Depuis_menu(Function(m) m.MNU_pesee_bande,
