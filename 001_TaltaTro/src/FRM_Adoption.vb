@@ -111,7 +111,8 @@ Public Class FRM_Adoption
         If No_petit_adopte <> 0 Then
             ' Found under another index. If it is the same mother, this is a duplicate and nothing
             ' is saved. Otherwise, after confirmation, the old entry is removed by shifting later
-            ' records down one, and the current page then takes the new data.
+            ' records down one, and the current page, moved with them when it came after, then
+            ' takes the new data.
             If No_petit_adopte <> Page Then
                 If TADOPTION(No_petit_adopte).NumFemelle = Enr_adoption.NumFemelle Then
                     MessageBox.Show("Cette adoption est deja enregistree !")
@@ -123,7 +124,7 @@ Public Class FRM_Adoption
                     For i = No_petit_adopte To Nb_a - 1
                         TADOPTION(i) = TADOPTION(i + 1)
                     Next
-                    Page = CShort(Page - 1)
+                    If Page > No_petit_adopte Then Page = CShort(Page - 1)
                     Nb_a = CShort(Nb_a - 1)
                     'on reecrit tout le fichier ADOPTION
                     f = File.Open(REP_PSION & nom_fichier, FileMode.Open, FileAccess.Write)
@@ -133,9 +134,13 @@ Public Class FRM_Adoption
                     For i = No_petit_adopte To Nb_a
                         TADOPTION(i).PutInstance(bw, i)
                     Next
+                    ' 38 bytes a record: the last one, moved down, leaves the file.
+                    f.SetLength(Nb_a * 38)
                     bw.Close()
-                    ' The edited record is then written at Page by the common code below.
+                    ' The edited record is then written at Page by the common code below; from
+                    ' the blank page, that is a new last record.
                     No_petit_adopte = Page
+                    If Page > Nb_a Then Nb_a = Page
                 End If
             Else
                 If TADOPTION(No_petit_adopte).NumFemelle <> Enr_adoption.NumFemelle Then

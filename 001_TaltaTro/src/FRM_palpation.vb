@@ -797,8 +797,8 @@ Public Class FRM_palpation
             If Thinit.GESTION_PALPATION Then
                 TBX_cause.Visible = True
                 LBL_cause.Visible = True
-                CMD_cause_left.Visible = True
-                CMD_cause_right.Visible = True
+                CMD_cause_left.Visible = CHO_cause.SelectedIndex > 0
+                CMD_cause_right.Visible = CHO_cause.SelectedIndex < CHO_cause.Items.Count - 1
             End If  'GESTION_PALPATION
         Else
             TBX_cause.Visible = False

@@ -25,5 +25,19 @@ Public Class MyDataGrid
         MyBase.OnMouseDown(e)
     End Sub
 
+    ''' <summary>
+    ''' The handheld's grid raises KeyDown for the arrow keys before it moves the cursor, and Right
+    ''' stops at the last column. The desktop grid takes the arrows in its cell editor without a
+    ''' KeyDown, and Right goes on to the first column.
+    ''' </summary>
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        Dim Touche As Keys = CType(m.WParam.ToInt32, Keys)
+        ' &H100 is WM_KEYDOWN.
+        If m.Msg <> &H100 Or Touche < Keys.Left Or Touche > Keys.Down Then Return MyBase.ProcessKeyPreview(m)
+        OnKeyDown(New KeyEventArgs(Touche))
+        If Touche = Keys.Right And CurrentCell.ColumnNumber = TableStyles(0).GridColumnStyles.Count - 1 Then Return True
+        Return MyBase.ProcessKeyPreview(m)
+    End Function
+
 
 End Class

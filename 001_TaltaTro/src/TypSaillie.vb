@@ -277,8 +277,8 @@ Public Class TypSaillie
 
     Public Shared Function GetInstance(ByRef br As IO.BinaryReader, ByVal i As Integer) As TypSaillie
         Dim numBat, numSalle, numCage As Short
-        Dim numfemelle, numMale1, numMale2, numMale3 As Integer
-        Dim insem, poidsFem, ConcSPZ, codeFam, codePere, codeFamPere, maj, codeOp As Short
+        Dim numfemelle, numMale1, numMale2, numMale3, poidsFem As Integer
+        Dim insem, ConcSPZ, codeFam, codePere, codeFamPere, maj, codeOp As Short
         Dim dateSaillie As DateTime
 
         br.BaseStream.Position = (i - 1) * 50
@@ -293,9 +293,9 @@ Public Class TypSaillie
         numMale1 = br.ReadInt32
         numMale2 = br.ReadInt32
         numMale3 = br.ReadInt32
-        ' The weight takes four bytes on disk, so it must be read as Int32 even though it is kept
-        ' as Short. Reading two bytes would misalign every following field.
-        poidsFem = CShort(br.ReadInt32)
+        ' The weight takes four bytes on disk: reading two bytes would misalign every following
+        ' field.
+        poidsFem = br.ReadInt32
         ConcSPZ = br.ReadInt16
         codeFam = br.ReadInt16
         ' The same applies here: four bytes on disk, narrowed to Short.

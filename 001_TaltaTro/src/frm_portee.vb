@@ -441,9 +441,11 @@ Public Class FRM_portee
         DT_portee.Columns.Add("Etat")
         DT_portee.Columns.Add("Puce")
         ' The Poids column exists only in these weight-entry modes. Every access to Columns(5) is
-        ' guarded by the same condition.
+        ' guarded by the same condition, and the grid has no cell for it otherwise.
         If (Me.Tag = "SEVRAGE" And SAISIE_POIDS_PETIT_SEVRAGE = True) Or (Me.Tag = "MB" And SAISIE_POIDS_PETIT_MB = True) Then
             DT_portee.Columns.Add("Poids")
+        Else
+            tableStyle.GridColumnStyles.Remove(poidsColStyle)
         End If
 
         ' Permet de remplir le tableau par defaut
@@ -518,6 +520,8 @@ Public Class FRM_portee
             DT_portee.Rows(0).Item(DT_portee.Columns(4)) = No_mere
         End If
 
+        ' Rows are added by Ajout_ligne only: the handheld's grid shows no new row.
+        DT_portee.DefaultView.AllowNew = False
         DG_portee.Focus()
 
     End Sub

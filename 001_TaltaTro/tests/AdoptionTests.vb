@@ -45,6 +45,43 @@ Public Class AdoptionTests
     End Sub
 
     <Fact>
+    Public Sub Un_petit_change_de_mere_depuis_la_page_vierge_reste_au_fichier()
+        Donnees()
+        Dim Adopte As Action(Of FRM_Adoption, String, String) =
+            Sub(f, Mere, Petit)
+                f.NUM_lapine.Text = Mere
+                f.NUM_baby.Text = Petit
+                f.NUM_poids.Text = "60"
+            End Sub
+        Depuis_menu(Function(m) m.MNU_adoption,
+                    Bande(1, "15/12/2026"),
+                    Sur(Of FRM_Adoption)(Sub(f)
+                                             Adopte(f, "101", "5")
+                                             Touche(f.NUM_baby, Keys.Escape)
+                                         End Sub))
+        Depuis_menu(Function(m) m.MNU_adoption,
+                    Bande(1, "15/12/2026"),
+                    Sur(Of FRM_Adoption)(Sub(f)
+                                             Adopte(f, "102", "6")
+                                             Touche(f.NUM_baby, Keys.Left)
+                                             Touche(f.NUM_baby, Keys.Right)
+                                             Touche(f.NUM_baby, Keys.Right)
+                                             Adopte(f, "102", "5")
+                                             Touche(f.NUM_baby, Keys.Left)
+                                         End Sub),
+                    Message("Ce petit est deja adopte sous la mere 101", DialogResult.Yes),
+                    Sur(Of FRM_Adoption)(Sub(f)
+                                             Touche(f.NUM_baby, Keys.Right)
+                                             Touche(f.NUM_baby, Keys.Right)
+                                             Adopte(f, "102", "7")
+                                             Touche(f.NUM_baby, Keys.Escape)
+                                         End Sub))
+        Assert.Equal(3 * 38, Octets("ADOPTION.001").Length)
+        Assert.Equal({10006, 10005, 10007}, {1, 2, 3}.Select(Function(i) Adoption(i).CodeAnimal).ToArray())
+        Assert.Equal(102, Adoption(2).NumFemelle)
+    End Sub
+
+    <Fact>
     Public Sub Adoption_refuse_un_doublon_et_propose_d_abandonner_une_mere_nulle()
         Donnees()
         ' The same young twice on doe 101, then onto doe 0.

@@ -25,24 +25,33 @@ Public Class MiseBasTests
         Assert.Contains("MB101126.002", Lignes("REP.TXT"))
     End Sub
 
+    ''' <summary>
+    ''' The litter grid of band 2's first doe, opened from Mise-Bas with 9 born alive; its
+    ''' messages, then the quit of Mise-Bas.
+    ''' </summary>
+    Private Shared Sub Dans_la_grille(ByVal Action As Action(Of FRM_portee), ByVal ParamArray Messages() As Etape)
+        Dim Etapes As New List(Of Etape) From {Bande(2, "10/11/2026"),
+            Sur(Of FRM_saisie_mise_bas)(Sub(f)
+                                            f.NUM_nb_vifs.Text = "9"
+                                            f.MNU_portee.PerformClick()
+                                            f.BUT_fermer.PerformClick()
+                                        End Sub),
+            Sur(Of FRM_portee)(Action)}
+        Etapes.AddRange(Messages)
+        Etapes.Add(Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Depuis_menu(Function(m) m.MNU_mise_bas, Etapes.ToArray())
+    End Sub
+
     <Fact>
     Public Sub La_grille_de_portee_enregistre_les_petits_de_la_mere()
         Donnees()
-        Depuis_menu(Function(m) m.MNU_mise_bas,
-                    Bande(2, "10/11/2026"),
-                    Sur(Of FRM_saisie_mise_bas)(Sub(f)
-                                                    f.NUM_nb_vifs.Text = "9"
-                                                    f.MNU_portee.PerformClick()
-                                                    f.BUT_fermer.PerformClick()
-                                                End Sub),
-                    Sur(Of FRM_portee)(Sub(f)
-                                           f.DG_portee.Item(0, 1) = "5"
-                                           f.DG_portee.Item(0, 2) = "2"
-                                           f.Ajout_ligne()
-                                           f.DG_portee.Item(1, 3) = "M"
-                                           f.BUT_quitter.PerformClick()
-                                       End Sub),
-                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Dans_la_grille(Sub(f)
+                           f.DG_portee.Item(0, 1) = "5"
+                           f.DG_portee.Item(0, 2) = "2"
+                           f.Ajout_ligne()
+                           f.DG_portee.Item(1, 3) = "M"
+                           f.BUT_quitter.PerformClick()
+                       End Sub)
         Dim Mere As TypPorteeDetail2 = Detail(1)
         Assert.Equal(201, Mere.NumFemelle)
         Assert.Equal(2005, Mere(1))
@@ -52,25 +61,43 @@ Public Class MiseBasTests
         Assert.Contains("MA101126.002", Lignes("REP.TXT"))
     End Sub
 
+    ''' <summary>An arrow key in the grid's cell editor, which hands it to the grid.</summary>
+    Private Shared Sub Fleche(ByVal Grille As MyDataGrid, ByVal Cle As Keys)
+        Dim Touche As System.Windows.Forms.Message = System.Windows.Forms.Message.Create(Grille.Handle, &H100, New IntPtr(Cle), IntPtr.Zero)
+        GetType(MyDataGrid).GetMethod("ProcessKeyPreview", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grille, New Object() {Touche})
+    End Sub
+
+    <Fact>
+    Public Sub La_grille_de_portee_prend_trois_petits_au_clavier()
+        Donnees()
+        Dim Nb_lignes As Integer
+        Dans_la_grille(Sub(f)
+                           f.DG_portee.CurrentCell = New DataGridCell(0, 1)
+                           f.DG_portee.Item(0, 1) = "5"
+                           ' Right up to the last column, where it stops; each Right
+                           ' more adds the next young.
+                           For Each Cle As Keys In {Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Right, Keys.Up}
+                               Fleche(f.DG_portee, Cle)
+                           Next
+                           Nb_lignes = f.DG_portee.BindingContext(f.DG_portee.DataSource).Count
+                           f.BUT_quitter.PerformClick()
+                       End Sub)
+        Dim Mere As TypPorteeDetail2 = Detail(1)
+        Assert.Equal(3, Nb_lignes)
+        Assert.Equal({2005, 2006, 2007}, {1, 2, 3}.Select(Function(i) Mere(i)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub La_grille_sans_puce_refuse_un_petit_saisi_deux_fois()
         Donnees()
         Ligne("ESPECE.DAT", 2, "0")
-        Depuis_menu(Function(m) m.MNU_mise_bas,
-                    Bande(2, "10/11/2026"),
-                    Sur(Of FRM_saisie_mise_bas)(Sub(f)
-                                                    f.NUM_nb_vifs.Text = "9"
-                                                    f.MNU_portee.PerformClick()
-                                                    f.BUT_fermer.PerformClick()
-                                                End Sub),
-                    Sur(Of FRM_portee)(Sub(f)
-                                           f.DG_portee.Item(0, 1) = "5"
-                                           f.Ajout_ligne()
-                                           f.DG_portee.Item(1, 1) = "5"
-                                           f.BUT_quitter.PerformClick()
-                                       End Sub),
-                    Message("Le no 2005 existe deja !"),
-                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Dans_la_grille(Sub(f)
+                           f.DG_portee.Item(0, 1) = "5"
+                           f.Ajout_ligne()
+                           f.DG_portee.Item(1, 1) = "5"
+                           f.BUT_quitter.PerformClick()
+                       End Sub,
+                       Message("Le no 2005 existe deja !"))
     End Sub
     <Fact>
     Public Sub Les_adoptes_proposes_suivent_le_rang_d_IA_de_la_mere()

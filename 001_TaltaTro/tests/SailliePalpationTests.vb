@@ -23,6 +23,27 @@ Public Class SailliePalpationTests
     End Sub
 
     <Fact>
+    Public Sub Saillie_porcs_garde_le_poids_d_une_truie_de_220_kg()
+        Dim Dossier As String = Donnees()
+        Ligne("ESPECE.DAT", 1, "PORCS")
+        Ligne("OPTIONS.DAT", 19, "Vrai")
+        ' Band 12 is coded 112 for pigs, and the only band with a file.
+        File.Copy(Dossier & "BANDE001.DAT", Dossier & "BANDE112.DAT")
+        File.Copy(Dossier & "LISTE001.DAT", Dossier & "LISTE112.DAT")
+        Depuis_menu(Function(m) m.MNU_saillie,
+                    Bande(1, ToDate(Now)),
+                    Sur(Of FRM_saillie)(Sub(f)
+                                            f.DAT_saillie.Text = ToDate(Now)
+                                            f.NUM_poids.Text = "220"
+                                            f.CMD_fermer.PerformClick()
+                                        End Sub),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Dim Nom As String = Directory.GetFiles(Dossier, "SA" & Format(Now, "ddMMyy") & ".*").Single()
+        Assert.Equal(220000, TypSaillie.GetInstance(Nom, 1).PoidsFemelle)
+        Assert.Contains(Path.GetFileName(Nom), Lignes("REP.TXT"))
+    End Sub
+
+    <Fact>
     Public Sub Saillie_chercher_une_mere_hors_bande()
         Donnees()
         Depuis_menu(Function(m) m.MNU_saillie,
@@ -84,6 +105,29 @@ Public Class SailliePalpationTests
         Assert.Equal(102, TypPalpation.GetInstance(Fichier, 2).NumFemelle)
         Assert.Equal(0S, TypPalpation.GetInstance(Fichier, 3).Maj)
         Assert.Contains("PA150126.001", Lignes("REP.TXT"))
+    End Sub
+
+    <Fact>
+    Public Sub Palpation_les_fleches_de_cause_s_arretent_aux_deux_bouts()
+        Donnees()
+        Dim Causes As New List(Of String)
+        Depuis_menu(Function(m) m.MNU_palpation,
+                    Bande(1, "15/01/2026"),
+                    Sur(Of FRM_palpation)(Sub(f)
+                                              ' From POSITIF back to NEGATIF, then every cause and
+                                              ' one step past each end.
+                                              If f.CMD_resultat_left.Visible Then f.CMD_resultat_left.PerformClick()
+                                              f.CMD_resultat_right.PerformClick()
+                                              Touche(f.TBX_cause, Keys.Left)
+                                              Causes.Add(f.TBX_cause.Text)
+                                              For Each Cause As Object In f.CHO_cause.Items
+                                                  Touche(f.TBX_cause, Keys.Right)
+                                              Next
+                                              Causes.Add(f.TBX_cause.Text)
+                                              f.CMD_fermer.PerformClick()
+                                          End Sub),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Assert.Equal({"VIDE", "DOUTEUSE"}, Causes)
     End Sub
 
     <Fact>
