@@ -369,7 +369,6 @@ Dim NB_CAUSES_SORTIE As Short
         ' Setting SelectedIndex raises SelectedIndexChanged, which loads the causes for the first
         ' type.
         CBX_type_sortie.SelectedIndex = 0
-		CBX_type_sortie.SelectedItem = 0
         ' A doe number already filled in when the form loads means an existing doe is being
         ' edited. The number is locked, and so is the date when the minimum is today.
         If NUM_lapine.Text <> "" Then 'modif..
@@ -573,6 +572,7 @@ Dim NB_CAUSES_SORTIE As Short
 
 	        TSORTIE(Rang).CauseSortie = CShort(CType(CBX_cause.SelectedItem, ItemData).Value)
 	        TSORTIE(Rang).DateSortie = ChaineToDate(DAT_date_sortie.Text)
+	        TSORTIE(Rang).CodeOperateur = CODE_OPERATEUR
 
 	        ' The location is cleared when Met_a_jour_ecran has hidden it; cleared fields give Val
 	        ' 0, so building, room and cage are stored as 0.
@@ -587,6 +587,8 @@ Dim NB_CAUSES_SORTIE As Short
 	        TSORTIE(Rang).NumBatiment = CShort(Val(NUM_batiment.Text))
 	        TSORTIE(Rang).NumSalle = CShort(Val(NUM_salle.Text))
 	        TSORTIE(Rang).NumCage = CShort(Val(NUM_cage.Text))
+	        ' As in Load: with a single building, its hidden number stays filled for the next exit.
+	        If NBR_BATIMENTS = 1 Then NUM_batiment.Text = CStr(NO_BATIMENT(1))
 
 	        Fichier_ecrire_tout_SO()
 
@@ -639,7 +641,11 @@ Dim NB_CAUSES_SORTIE As Short
 			Me.Close()
 		Else
 			NUM_lapine.Text = ""
-			NUM_batiment.Text = ""
+			If NBR_BATIMENTS = 1 Then
+				NUM_batiment.Text = CStr(NO_BATIMENT(1))
+			Else
+				NUM_batiment.Text = ""
+			End If
 			NUM_salle.Text = ""
 			NUM_cage.Text = ""
 			NUM_lapine.Focus()

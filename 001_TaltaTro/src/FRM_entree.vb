@@ -149,10 +149,12 @@ Public Class FRM_entree
         ' The tag decides whether Valider appends a new entry or overwrites slot Rang. Rang stays
         ' in the form field for Valider and Supprimer.
         Me.Tag = "AJOUT"
+        CMD_supprimer.Visible = False
         If Val(NUM_lapine.Text) <> 0 Then
             Rang = Renvoie_rang_lapine(CType(NUM_lapine.Text, Integer))
             If Rang <> 0 Then
                 Me.Tag = "MODIF"
+                CMD_supprimer.Visible = True
                 DAT_date_naissance.Text = TENTREE(Rang).DateNaissance
                 NUM_batiment.Text = CType(TENTREE(Rang).NumBatiment, String)
                 NUM_salle.Text = CType(TENTREE(Rang).NumSalle, String)
@@ -222,6 +224,9 @@ Public Class FRM_entree
                     TENTREE(I).NumBatiment = TENTREE(I + 1).NumBatiment
                     TENTREE(I).NumSalle = TENTREE(I + 1).NumSalle
                     TENTREE(I).NumCage = TENTREE(I + 1).NumCage
+                    TENTREE(I).PoidsFemelle = TENTREE(I + 1).PoidsFemelle
+                    TENTREE(I).Noyau_GP = TENTREE(I + 1).Noyau_GP
+                    TENTREE(I).CodeOp = TENTREE(I + 1).CodeOp
                 Next I
                 MAX_EN = MAX_EN - 1
                 Fichier_Ecrire_tout_EN()
@@ -276,11 +281,10 @@ Public Class FRM_entree
                 TENTREE(MAX_EN).NumCage = CType(Val(NUM_cage.Text), Short)
             End If
             If ESPECE = "PORCS" Then
-                ' The scaled value must fit a Short: 1.5 gives 1500, and anything above 32.767
-                ' overflows when converted.
-                TENTREE(MAX_EN).PoidsFemelle = CType(Val(NUM_poids.Text) * 1000, Short)
+                ' The weight is stored in grams: 1.5 gives 1500.
+                TENTREE(MAX_EN).PoidsFemelle = CType(Val(NUM_poids.Text) * 1000, Integer)
             Else
-                TENTREE(MAX_EN).PoidsFemelle = CType(Val(NUM_poids.Text), Short)
+                TENTREE(MAX_EN).PoidsFemelle = CType(Val(NUM_poids.Text), Integer)
             End If
             If Me.CHK_noyau_GP.Checked = True Then
                 ' The nucleus flag is stored as -1 for checked and 0 for unchecked, and read back
@@ -305,9 +309,9 @@ Public Class FRM_entree
                 TENTREE(Rang).NumCage = CType(Val(NUM_cage.Text), Short)
             End If
             If ESPECE = "PORCS" Then
-                TENTREE(Rang).PoidsFemelle = CType(Val(NUM_poids.Text) * 1000, Short)
+                TENTREE(Rang).PoidsFemelle = CType(Val(NUM_poids.Text) * 1000, Integer)
             Else
-                TENTREE(Rang).PoidsFemelle = CType(Val(NUM_poids.Text), Short)
+                TENTREE(Rang).PoidsFemelle = CType(Val(NUM_poids.Text), Integer)
             End If
             If Me.CHK_noyau_GP.Checked = True Then
                 TENTREE(Rang).Noyau_GP = -1

@@ -325,6 +325,8 @@ Public Class FRM_incident
                 TINCIDENT(I).DateIncident = TINCIDENT(I + 1).DateIncident
                 TINCIDENT(I).Quantite = TINCIDENT(I + 1).Quantite
                 TINCIDENT(I).CauseIncident = TINCIDENT(I + 1).CauseIncident
+                TINCIDENT(I).PlanSanitaire = TINCIDENT(I + 1).PlanSanitaire
+                TINCIDENT(I).CodeOperateur = TINCIDENT(I + 1).CodeOperateur
             Next
             MAX_INC = MAX_INC - 1
             Fichier_Ecrire_tout_IN()

@@ -108,14 +108,13 @@ Public Class TypEntree
     End Property
 
     ''' <summary>
-    ''' The backing field is an Integer and is written as four bytes. This property narrows it to
-    ''' Int16, so a stored weight above 32767 makes the getter throw OverflowException.
+    ''' The backing field is an Integer and is written as four bytes: a pig's weight in grams.
     ''' </summary>
-    Property PoidsFemelle() As Int16
+    Property PoidsFemelle() As Integer
         Get
             Return _poidsFemelle
         End Get
-        Set(ByVal Value As Int16)
+        Set(ByVal Value As Integer)
             _poidsFemelle = Value
         End Set
     End Property
@@ -190,17 +189,17 @@ Public Class TypEntree
         Dim tent_num_batim As Int16 = br.ReadInt16
         Dim tent_num_salle As Int16 = br.ReadInt16
         Dim tent_num_cage As Int16 = br.ReadInt16
-        ' The weight is stored as four bytes but narrowed to Int16 here, so a stored value above
-        ' 32767 raises OverflowException.
-        Dim tent_poids_femel As Int16 = br.ReadInt32
+        ' The weight is stored as four bytes.
+        Dim tent_poids_femel As Integer = br.ReadInt32
         Dim tent_noyau_gp As Int16 = br.ReadInt16
-        ' This is read only to move past the whole record. The constructor does not take it and
-        ' sets CODE_OPERATEUR instead.
+        ' The constructor does not take the operator and sets CODE_OPERATEUR: the stored one is
+        ' set back after it.
         Dim tent_code_op As Int16 = br.ReadInt16
         ' Construct and fill a variable of TypEntree type
         Dim enreg As New TypEntree(tent_cod_animal, _
         tent_date_naiss, tent_num_batim, tent_num_salle, _
         tent_num_cage, tent_poids_femel, tent_noyau_gp)
+        enreg.CodeOp = tent_code_op
 
         Return enreg
     End Function

@@ -59,6 +59,71 @@ Public Class MereTests
     End Sub
 
     <Fact>
+    Public Sub Supprimer_un_incident_garde_l_operateur_de_l_autre()
+        Donnees()
+        Dim Incident As Action(Of FRM_incident, String, Integer) =
+            Sub(f, Mere, Operateur)
+                f.NUM_lapine.Focus()
+                f.NUM_lapine.Text = Mere
+                f.CHO_incident.SelectedIndex = 1
+                f.CHO_operateur.SelectedIndex = Operateur
+                f.NUM_qte.Text = "1"
+                f.DAT_incident.Text = "10/12/2026"
+                f.DAT_incident.Focus()
+            End Sub
+        Depuis_menu(Function(m) m.MNU_incident,
+                    Sur(Of FRM_incident)(Sub(f)
+                                             ' The screen fills its lists in Activated, still queued.
+                                             Application.DoEvents()
+                                             Incident(f, "101", 0)
+                                             f.CMD_valider.PerformClick()
+                                             Incident(f, "102", 1)
+                                             f.CMD_valider.PerformClick()
+                                             Incident(f, "101", 0)
+                                             f.CMD_supprimer.PerformClick()
+                                             f.CMD_quitter.PerformClick()
+                                         End Sub),
+                    Message("Tout est correct ?", DialogResult.Yes),
+                    Message("Tout est correct ?", DialogResult.Yes),
+                    Message("Voulez-vous supprimer l'incident de la mere 101 ?", DialogResult.Yes))
+        Dim Reste As TypIncident = TypIncident.GetInstance(Thinit.REP_PSION & "INCIDENT.DAT", 1)
+        Assert.Equal(20, Octets("INCIDENT.DAT").Length)
+        Assert.Equal(102, Reste.CodeAnimal)
+        Assert.Equal(2S, Reste.CodeOperateur)
+    End Sub
+
+    <Fact>
+    Public Sub Entree_de_porcs_en_kilos_puis_supprimee_laisse_l_autre_entiere()
+        Dim Dossier As String = Donnees()
+        Ligne("ESPECE.DAT", 1, "PORCS")
+        Dim Supprimer As Boolean
+        Depuis_menu(Function(m) m.MNU_entrees,
+                    Sur(Of FRM_entree)(Sub(f)
+                                           For Each Cochette As String() In {({"555", "120"}), ({"556", "130"}), ({"555", ""})}
+                                               f.NUM_lapine.Focus()
+                                               f.NUM_lapine.Text = Cochette(0)
+                                               f.DAT_date_naissance.Focus()
+                                               If Cochette(1) = "" Then Exit For
+                                               f.DAT_date_naissance.Text = "01/06/2026"
+                                               f.NUM_poids.Text = Cochette(1)
+                                               f.CMD_valider.PerformClick()
+                                           Next
+                                           Supprimer = f.CMD_supprimer.Visible
+                                           f.CMD_supprimer.PerformClick()
+                                           f.CMD_quitter.PerformClick()
+                                       End Sub),
+                    Message("Tout est correct ?", DialogResult.Yes),
+                    Message("Tout est correct ?", DialogResult.Yes),
+                    Message("Voulez-vous supprimer l'entree de la mere 555 ?", DialogResult.Yes),
+                    Message("Poids moyen"))
+        Dim Reste As TypEntree = TypEntree.GetInstance(Thinit.REP_PSION & "ENTREES.DAT", 1)
+        Assert.True(Supprimer)
+        Assert.Equal(26, Octets("ENTREES.DAT").Length)
+        Assert.Equal(556, Reste.CodeAnimal)
+        Assert.Equal(130000, Reste.PoidsFemelle)
+    End Sub
+
+    <Fact>
     Public Sub Entree_enregistre_la_nouvelle_mere_et_l_operateur()
         Donnees()
         Depuis_menu(Function(m) m.MNU_entrees,
@@ -108,6 +173,31 @@ Public Class MereTests
         Assert.Equal(2S, Fiche(101).CauseSortie)
         Assert.Equal(0S, Fiche(102).CauseSortie)
         Assert.Contains("SORTIES.DAT", Lignes("REP.TXT"))
+    End Sub
+
+    <Fact>
+    Public Sub Sortie_garde_le_type_l_operateur_et_le_batiment_apres_un_abandon()
+        Donnees()
+        Depuis_menu(Function(m) m.MNU_sorties,
+                    Sur(Of FRM_sortie)(Sub(f)
+                                           f.NUM_lapine.Text = "103"
+                                           f.CMD_quitter.PerformClick()
+                                           For Each Mere As String In {"101", "102"}
+                                               f.NUM_lapine.Text = Mere
+                                               f.DAT_date_sortie.Text = "14/12/2026"
+                                               f.CMD_valider.PerformClick()
+                                           Next
+                                           f.CMD_quitter.PerformClick()
+                                       End Sub),
+                    Message("Tout est correct ?", DialogResult.Yes),
+                    Message("Tout est correct ?", DialogResult.Yes))
+        For Rang As Integer = 1 To 2
+            Dim Sortie As TypSortie = TypSortie.GetInstance(Thinit.REP_PSION & "SORTIES.DAT", Rang)
+            Assert.Equal(0S, Sortie.CodeTypeSortie)
+            Assert.Equal(1S, Sortie.CodeOperateur)
+            Assert.Equal(1S, Sortie.NumBatiment)
+            Assert.Equal(1S, Fiche(Sortie.CodeAnimal).CauseSortie)
+        Next
     End Sub
 
     <Fact>
