@@ -168,7 +168,8 @@ Public Class FRM_pesee_bande
 
         Dim rep As Windows.Forms.DialogResult
 
-        If Not Enregistre_ecran() Then Exit Sub
+        ' A screen that can't be saved stays open on its message.
+        If Not Enregistre_ecran() Then e.Cancel = True : Exit Sub
 
         rep = MessageBox.Show("Voulez-vous quitter ?", "", _
                 MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)

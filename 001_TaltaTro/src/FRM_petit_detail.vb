@@ -22,6 +22,7 @@ Public Class FRM_petit_detail
             Else
                 TIDENT(iPage).SexePetit(iRang) = "M"c
             End If
+            TIDENT(iPage).NumPuce(iRang) = Trim(NUM_puce.Text)
         Else
             ' Zero marks an empty slot, which is purged when the form closes.
             TIDENT(iPage)(iRang) = 0
@@ -57,6 +58,7 @@ Public Class FRM_petit_detail
         Else
             NUM_Sexe_petit.Text = 1
         End If
+        NUM_puce.Text = Trim(TIDENT(iPage).NumPuce(iRang))
         ' These visibility flags set the navigation bounds 1 to Val(TXT_sevres). The arrow keys
         ' and Enter check them before changing page.
         If iRang > 1 Then
@@ -106,7 +108,7 @@ Public Class FRM_petit_detail
                 No_ligne = 1
                 ' Slots before No_ligne are already non-zero, so enough non-zero entries remain
                 ' further on for the inner loop to stop.
-                While No_ligne < iColonne
+                While No_ligne <= iColonne
                     While TIDENT(iPage)(No_ligne) = 0
                         ' Each pass shifts slots No_ligne+1 to 25 down by one. ID, sex and chip
                         ' move together so they stay aligned.

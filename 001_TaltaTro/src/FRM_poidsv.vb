@@ -36,6 +36,8 @@ Public Class FRM_poidsv
 
         ' The list is written before TPESEEV and MAX_PV are cleared, so this order must be kept.
         Fichier_Ecrire_tout_PV()
+        ' The file goes on the list of files to send, as every other weighing screen's does.
+        If MAX_PV Then Met_a_jour_repertoire("PV" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE)
         TPESEEV = Nothing
         MAX_PV = 0
 

@@ -351,8 +351,14 @@ Public Class FRM_sortie_petit
                 If Rang_cause <> -1 Then CBX_cause.SelectedIndex = Rang_cause
 
                 DAT_sortie.Text = TSORTIEP(iRang).DateSortie
-                NUM_poids.Text = TSORTIEP(iRang).Poids
-                NUM_refus.Text = TSORTIEP(iRang).Refus
+                ' For PORCS the weights are stored in grams and shown in kilos, as typed.
+                If ESPECE = "PORCS" Then
+                    NUM_poids.Text = CType(TSORTIEP(iRang).Poids / 1000, String)
+                    NUM_refus.Text = CType(TSORTIEP(iRang).Refus / 1000, String)
+                Else
+                    NUM_poids.Text = TSORTIEP(iRang).Poids
+                    NUM_refus.Text = TSORTIEP(iRang).Refus
+                End If
                 NUM_nbJ_nonConso.Text = TSORTIEP(iRang).NbJNonConso
 
                 If TSORTIEP(iRang).Diarrhee Then TBX_DExt.Text = "X" Else TBX_DExt.Text = ""

@@ -154,9 +154,11 @@ Public Class FRM_stock
         nomFichier = "ST" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE
         Fichier_lire_tout_ST(nomFichier)
 
-        ' The screen opens on a blank new entry.
+        ' The screen opens on the first silo's stored entry, looked up as when the silo changes,
+        ' or on a blank new entry.
         Page = 0
         TSTOCK(0) = New TypStock
+        Cherche_stock()
         Prepare_ecran()
 
         FRA_patience.Visible = False

@@ -39,11 +39,11 @@ Public Class TypStock
         End Set
     End Property
 
-    Public Property stock() As Short
+    Public Property stock() As Integer
         Get
             stock = _stock
         End Get
-        Set(ByVal Value As Short)
+        Set(ByVal Value As Integer)
             _stock = Value
         End Set
     End Property

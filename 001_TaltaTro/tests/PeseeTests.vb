@@ -28,6 +28,26 @@ Public Class PeseeTests
     End Sub
 
     <Fact>
+    Public Sub Pesee_bande_reste_ouverte_sur_une_portee_sans_petits()
+        Donnees()
+        Dim Ouvert As Boolean
+        Depuis_menu(Function(m) m.MNU_pesee_bande,
+                    Bande(1, "15/12/2026"),
+                    Sur(Of FRM_pesee_bande)(Sub(f)
+                                                f.NUM_poids_portee.Text = "500"
+                                                f.CMD_fermer.PerformClick()
+                                                Ouvert = f.Visible
+                                                f.NUM_nb_petits.Text = "8"
+                                                f.CMD_fermer.PerformClick()
+                                            End Sub),
+                    Message("Le nombre de petits ne peut être 0 !"),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Assert.True(Ouvert)
+        Assert.Equal(500, TypMesure.GetInstance(Fichier("PO151226.001"), 1).PoidsPortee)
+        Assert.Equal(8S, TypMesure.GetInstance(Fichier("PO151226.001"), 1).NbPetits)
+    End Sub
+
+    <Fact>
     Public Sub Pesee_bande_porcs_en_kilos_est_enregistree_en_grammes()
         Dim Dossier As String = Donnees()
         Ligne("ESPECE.DAT", 1, "PORCS")
@@ -107,6 +127,7 @@ Public Class PeseeTests
                                        End Sub))
         Assert.Equal(3001, TypPeseeInt.GetInstance(Fichier("PV151226.003"), 1).NumPetit)
         Assert.Equal(92S, TypPeseeInt.GetInstance(Fichier("PV151226.003"), 2).PoidsPetit)
+        Assert.Contains("PV151226.003", Lignes("REP.TXT"))
     End Sub
 
     <Fact>

@@ -31,6 +31,37 @@ Public Class PetitTests
     End Sub
 
     <Fact>
+    Public Sub Identification_garde_un_petit_saisi_apres_une_case_vide_et_les_puces()
+        Donnees()
+        Dim Puce_page_2 As String = ""
+        Depuis_menu(Function(m) m.MNU_identification_petit,
+                    Bande(2, "15/12/2026"),
+                    Sur(Of FRM_identification_petit)(Sub(f)
+                                                         f.CMD_suivant.PerformClick()
+                                                         Frappe(f.NUM_a_sevrer, Keys.Enter, ChrW(13))
+                                                         Touche(f.NUM_a_sevrer, Keys.Escape)
+                                                     End Sub),
+                    Sur(Of FRM_petit_detail)(Sub(f)
+                                                 f.NUM_puce.Text = "250001"
+                                                 f.CMD_suivant.PerformClick()
+                                                 Puce_page_2 = f.NUM_puce.Text
+                                                 f.NUM_puce.Text = "250002"
+                                                 f.CMD_suivant.PerformClick()
+                                                 f.CMD_suivant.PerformClick()
+                                                 f.NUM_petit.Text = "24"
+                                                 f.CMD_fermer.PerformClick()
+                                             End Sub),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Dim Mere As TypPorteeDetail2 = TypPorteeDetail2.GetInstance(Thinit.REP_PSION & "MA.002", 2)
+        Assert.Equal("", Puce_page_2)
+        Assert.Equal(202, Mere.NumFemelle)
+        Assert.Equal({2011, 2012, 2024}, {1, 2, 3}.Select(Function(i) Mere(i)).ToArray())
+        Assert.Equal({"250001", "250002"}, {1, 2}.Select(Function(i) Mere.NumPuce(i).Trim()).ToArray())
+        Assert.Equal(3S, Mere.NbPetitsId)
+    End Sub
+
+    <Fact>
     Public Sub Identification_aller_a_une_mere_par_son_numero()
         Donnees()
         Ligne("OPTIONS.DAT", 70, "Vrai")
@@ -86,6 +117,28 @@ Public Class PetitTests
                     Message("Voulez-vous supprimer la sortie du petit 7005 ?", DialogResult.Yes))
         Assert.Equal("50", Poids)
         Assert.False(File.Exists(Thinit.REP_PSION.Replace("\", "/") & "SORTIESP.DAT"))
+    End Sub
+
+    <Fact>
+    Public Sub Sortie_de_porcelet_modifiee_garde_son_poids_en_grammes()
+        Donnees()
+        Ligne("ESPECE.DAT", 1, "PORCS")
+        For Each Session As Integer In {1, 2}
+            Dim Etapes As New List(Of Etape) From {
+                Sur(Of FRM_sortie_petit)(Sub(f)
+                                             f.NUM_petit.Focus()
+                                             f.NUM_petit.Text = "7005"
+                                             f.NUM_poids.Focus()
+                                             If Session = 1 Then
+                                                 f.CBX_cause.SelectedIndex = 1
+                                                 f.NUM_poids.Text = "15"
+                                             End If
+                                             f.BUT_fermer.PerformClick()
+                                         End Sub)}
+            If Session = 2 Then Etapes.Add(Message("Voulez vraiment modifier cette sortie ?", DialogResult.Yes))
+            Depuis_menu(Function(m) m.MNU_sorties_petits, Etapes.ToArray())
+        Next
+        Assert.Equal(15000, TypSortie.GetInstance(Thinit.REP_PSION & "SORTIESP.DAT", 1).Poids)
     End Sub
 
     <Fact>

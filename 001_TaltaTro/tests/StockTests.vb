@@ -49,4 +49,25 @@ Public Class StockTests
         Assert.Equal("SILO 1", Stock(1).codeSilo)
         Assert.Equal(1S, Stock(1).ouverture)
     End Sub
+
+    <Fact>
+    Public Sub Stocks_rouvert_montre_le_stock_du_silo_et_le_remplace()
+        Donnees()
+        Dim Montre As String = ""
+        For Each Quantite As String In {"1200", "40000"}
+            Depuis_menu(Function(m) m.MNU_stocks,
+                        Bande(1, "15/12/2026"),
+                        Sur(Of FRM_stock)(Sub(f)
+                                              Montre = f.NUM_stock.Text
+                                              f.OPT_ouverture.Checked = True
+                                              f.NUM_stock.Text = Quantite
+                                              f.CMD_valider.PerformClick()
+                                              f.CMD_fermer.PerformClick()
+                                          End Sub),
+                        Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Next
+        Assert.Equal("1200", Montre)
+        Assert.Equal(14, Octets("ST151226.001").Length)
+        Assert.Equal(40000, Stock(1).stock)
+    End Sub
 End Class
