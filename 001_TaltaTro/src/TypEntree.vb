@@ -108,7 +108,7 @@ Public Class TypEntree
     End Property
 
     ''' <summary>
-    ''' The backing field is an Integer and is written as four bytes: a pig's weight in grams.
+    ''' The backing field is an Integer and is written as four bytes (grams, for pigs).
     ''' </summary>
     Property PoidsFemelle() As Integer
         Get
