@@ -633,11 +633,13 @@ Partial Public Class FRM_menu
         Numero_bande = New FRM_saisie_num_bande
         Numero_bande.Tag = "PI"
         Numero_bande.ShowDialog()
-        If NO_BANDE_ACTIVE <> "" AndAlso IDENTIFICATION_PORTEE(RANG_BANDE_ACTIVE) = 0 Then
-            MessageBox.Show("Pas de petits identifies dans cette bande !")
-        ElseIf NO_BANDE_ACTIVE <> "" Then
-            Pesee_int = New FRM_pesee_int
-            Pesee_int.ShowDialog()
+        If NO_BANDE_ACTIVE <> "" Then
+            If IDENTIFICATION_PORTEE(RANG_BANDE_ACTIVE) = 0 Then
+                MessageBox.Show("Pas de petits identifies dans cette bande !")
+            Else
+                Pesee_int = New FRM_pesee_int
+                Pesee_int.ShowDialog()
+            End If
         End If
     End Sub
 
