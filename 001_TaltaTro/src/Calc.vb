@@ -102,7 +102,7 @@ Partial Public Class Calc
         If Operation <> "" Then
             Num1 = Ch1
             ' An operator followed directly by Enter uses 0 as the second operand.
-            If Ch2 = "" Then
+            If Ch2 = "" OrElse Ch2 = "," Then
                 Num2 = 0
             Else
                 Num2 = Ch2
@@ -134,7 +134,7 @@ Partial Public Class Calc
                     Result = True
                 Case "*"
                     Res = Num1 * Num2
-                    If Res > 99999999 Then
+                    If Math.Abs(Res) > 99999999 Then
                         LBL_result.Text = "ERREUR"
                         Ch1 = ""
                         Result = False
@@ -169,6 +169,9 @@ Partial Public Class Calc
 
     Private Sub Calc_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         LBL_result.Text = "0"
+        Ch1 = ""
+        Ch2 = ""
+        Operation = ""
         Result = False
     End Sub
 
@@ -215,11 +218,11 @@ Partial Public Class Calc
                     ' is pending, and an emptied entry becomes "0".
                     If Ch2 <> "" Then
                         Ch2 = Ch2.Substring(0, Ch2.Length - 1)
-                        If Ch2 = "" Then Ch2 = "0"
+                        If Ch2 = "" OrElse Ch2 = "," Then Ch2 = "0"
                         LBL_result.Text = Met_en_forme(CType(Ch2, Double))
                     ElseIf Operation = "" AndAlso Ch1 <> "" Then
                         Ch1 = Ch1.Substring(0, Ch1.Length - 1)
-                        If Ch1 = "" Then Ch1 = "0"
+                        If Ch1 = "" OrElse Ch1 = "," Then Ch1 = "0"
                         LBL_result.Text = Met_en_forme(CType(Ch1, Double))
                     End If
                 End If
@@ -293,7 +296,9 @@ Partial Public Class Calc
         ' divisor.
         If Ch2 <> "" Then
             Affiche_resultat()
+            If Ch1 = "" Then Exit Sub
         Else
+            If Ch1 = "," Then Ch1 = "0"
             Valeur = Ch1
             LBL_result.Text = Met_en_forme(Valeur)
         End If
@@ -311,7 +316,9 @@ Partial Public Class Calc
         End If
         If Ch2 <> "" Then
             Affiche_resultat()
+            If Ch1 = "" Then Exit Sub
         Else
+            If Ch1 = "," Then Ch1 = "0"
             Valeur = Ch1
             LBL_result.Text = Met_en_forme(Valeur)
         End If
@@ -328,7 +335,9 @@ Partial Public Class Calc
         End If
         If Ch2 <> "" Then
             Affiche_resultat()
+            If Ch1 = "" Then Exit Sub
         Else
+            If Ch1 = "," Then Ch1 = "0"
             Valeur = Ch1
             LBL_result.Text = Met_en_forme(Valeur)
         End If
@@ -350,7 +359,9 @@ Partial Public Class Calc
         End If
         If Ch2 <> "" Then
             Affiche_resultat()
+            If Ch1 = "" Then Exit Sub
         Else
+            If Ch1 = "," Then Ch1 = "0"
             Valeur = Ch1
             LBL_result.Text = Met_en_forme(Valeur)
         End If

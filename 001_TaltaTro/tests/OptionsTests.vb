@@ -50,7 +50,7 @@ Public Class OptionsTests
     <Fact>
     Public Sub Calculette_et_a_propos()
         Donnees()
-        Dim Resultat As String = "", Version As String = ""
+        Dim Resultat As String = "", Seul_point As String = "", Version As String = ""
         Depuis_menu(Function(m) m.MNU_calculette,
                     Sur(Of Calc)(Sub(f)
                                      For Each Bouton As Button In {f.BUT_1, f.BUT_2, f.BUT_point}
@@ -62,6 +62,11 @@ Public Class OptionsTests
                                          Bouton.PerformClick()
                                      Next
                                      Resultat = f.LBL_result.Text
+                                     ' A lone separator before an operator counts as 0.
+                                     For Each Bouton As Button In {f.BUT_clear, f.BUT_point, f.BUT_plus, f.BUT_4, f.BUT_egal}
+                                         Bouton.PerformClick()
+                                     Next
+                                     Seul_point = f.LBL_result.Text
                                      f.Close()
                                  End Sub))
         Depuis_menu(Function(m) m.MNU_APropos,
@@ -70,6 +75,7 @@ Public Class OptionsTests
                                             f.CMD_fermer.PerformClick()
                                         End Sub))
         Assert.Equal("17,5", Resultat.Trim())
+        Assert.Equal("4", Seul_point.Trim())
         Assert.Contains("Version 1.2.0", Version)
     End Sub
 
