@@ -33,6 +33,11 @@ Public Class DateTextBox
         Dim start, stop_, punt, cpt As Integer
         ' A key whose Chr(KeyCode) equals myType is treated as a request to insert "/".
         Dim myType As String = "¿"
+        ' Keypad digits give the same character as the top-row digits, and the keypad divide
+        ' key counts as the separator key.
+        Dim touche As String = Chr(e.KeyCode)
+        If e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9 Then touche = Chr(Asc("0") + (e.KeyCode - Keys.NumPad0))
+        If e.KeyCode = Keys.Divide Then touche = myType
         ' This local hides the field. Index 0 is unused, and 1 and 2 hold the positions of the
         ' first and second "/". A value of 0 means that separator is not present.
         Dim myPosDate(2) As Integer
@@ -52,7 +57,7 @@ Public Class DateTextBox
                     SelectionLength = TextLength
                     e.Handled = True
             End Select
-        ElseIf Not (InStr("0123456789" & myType, Chr(e.KeyCode)) = 0) And Not (e.KeyCode = Keys.Back) And Not (e.KeyCode = Keys.Delete) Then
+        ElseIf Not (InStr("0123456789" & myType, touche) = 0) And Not (e.KeyCode = Keys.Back) And Not (e.KeyCode = Keys.Delete) Then
             '
             '   Si j'ai un chiffre ou autre signe admis
             '
@@ -86,7 +91,7 @@ Public Class DateTextBox
                 Next
                 ' determination de la longueur de la chaine pour ajouter des separateurs si trop court.
 
-                If Not Chr(e.KeyCode) = myType Then
+                If Not touche = myType Then
                     ' The field under the caret is already full (2 day digits, 2 month digits or 4
                     ' year digits), so the key is dropped.
                     If start < 2 And courtAvant.Length = 2 Then
@@ -130,16 +135,16 @@ Public Class DateTextBox
                     SelectionStart = start
                 End If
             Loop While longAvant = False
-            If Not Chr(e.KeyCode) = myType Then
+            If Not touche = myType Then
                 If start <= myPosDate(1) Or myPosDate(1) = 0 Then
                     '
                     '   si je suis avant le 1er séparateur 
                     '   
                     If courtAvant.Length < 2 Or (myPosDate(1) > 2 And start > 1) Then
-                        Text = Text.Substring(0, start) & Chr(e.KeyCode) & Text.Substring(start)
+                        Text = Text.Substring(0, start) & touche & Text.Substring(start)
                         ' No day starts with 4 to 9, so a first day digit above 3 gets a leading
                         ' zero: "5" becomes "05".
-                        If Val(Chr(e.KeyCode)) > 3 And courtAvant.Length = 0 Then
+                        If Val(touche) > 3 And courtAvant.Length = 0 Then
                             ' sauf si en courtAvant.Length = 0 => permet la saisie d'une date decimale 
                             Text = Text.Substring(0, start) & "0" & Text.Substring(start)
                             start += 1
@@ -153,9 +158,9 @@ Public Class DateTextBox
                     '   Si je suis avant le 2ème séparateur
                     '
                     If courtApres.Length < 2 Or (courtApres.Length < 5 And myPosDate(2) = 0) Then
-                        Text = Text.Substring(0, start) & Chr(e.KeyCode) & Text.Substring(start)
+                        Text = Text.Substring(0, start) & touche & Text.Substring(start)
                         ' A first month digit above 1 gets a leading zero: "3" becomes "03".
-                        If Val(Chr(e.KeyCode)) > 1 And courtApres.Length = 0 Then
+                        If Val(touche) > 1 And courtApres.Length = 0 Then
                             Text = Text.Substring(0, start) & "0" & Text.Substring(start)
                             start += 1
                         End If
@@ -165,7 +170,7 @@ Public Class DateTextBox
                 Else
                     ' The year is limited to 4 digits.
                     If charatoi.Length < 4 Then
-                        Text = Text.Substring(0, start) & Chr(e.KeyCode) & Text.Substring(start)
+                        Text = Text.Substring(0, start) & touche & Text.Substring(start)
                         SelectionStart = start + 1
                     End If
                     e.Handled = True
