@@ -9,8 +9,8 @@ Public Class DecimalTextBox
 
     'par defaut le reglage de TabChar est le separateur de decimale de Windows (. ou ,)
     Public Sub New()
-        ' CurrencyDecimalSeparator is a string, and only its first character is kept.
-        MyBase.New(New Char() {System.Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencyDecimalSeparator})
+        ' NumberDecimalSeparator is a string, and only its first character is kept.
+        MyBase.New(New Char() {System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator})
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -24,8 +24,8 @@ Public Class DecimalTextBox
             If Not TabChar(0) = "." AndAlso e.KeyChar = "." Then
                 'on intervertit la virgule et le point
                 e.Handled = True
-                If Not _decimalePresente Then
-                    Text = Text.Insert(SelectionStart, TabChar(0))
+                If Not _decimalePresente AndAlso Me.Text.Length > 0 Then
+                    Text = Text.Remove(SelectionStart, SelectionLength).Insert(SelectionStart, TabChar(0))
                     SelectionStart = Text.IndexOf(TabChar(0)) + 1
                     _decimalePresente = True
                 End If
