@@ -59,8 +59,6 @@ Public Class FRM_Balance
                 i = i + 1
             End If
         Loop
-        MODELE_BALANCE = CBX_modele.Text
-
         If trouve Then
 
             ' Str puts a leading space before non-negative numbers, so Trim removes it.
@@ -78,17 +76,14 @@ Public Class FRM_Balance
                     TXT_parite.Text = "Impaire"
             End Select
 
-            LONGUEUR_MESSAGE_BALANCE = TBALANCE(i).LongueurMessage
-            LONGUEUR_MESSAGE_BALANCE_INSTABLE = TBALANCE(i).LongueurMessageInstable
-
-            NUM_longstable.Text = CStr(LONGUEUR_MESSAGE_BALANCE)
-            NUM_longinst.Text = CStr(LONGUEUR_MESSAGE_BALANCE_INSTABLE)
+            NUM_longstable.Text = CStr(TBALANCE(i).LongueurMessage)
+            NUM_longinst.Text = CStr(TBALANCE(i).LongueurMessageInstable)
 
             NUM_portee.Text = Trim(Str(TBALANCE(i).Portee))
 
         End If
 
-        If MODELE_BALANCE = "_Aucune" Then
+        If CBX_modele.Text = "_Aucune" Then
             FRA_parametres.Visible = False
         Else
             FRA_parametres.Visible = True
@@ -104,6 +99,7 @@ Public Class FRM_Balance
         Dim i As Integer
 
         i = CBX_modele.SelectedIndex
+        If i < 0 Then Exit Sub
 
         ' Combo index equals TBALANCE index, because "_Aucune" fills slot 0 and the models were
         ' added in order from TBALANCE(1).
