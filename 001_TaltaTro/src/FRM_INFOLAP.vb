@@ -182,25 +182,28 @@ Public Class FRM_infolap
                         End If
                     End While
 
-                    If trouve Then
-                        CHO_incident.Items.Add(New ItemData(LST_CODE_INCID(i), EnrFiche(num_incident).ToString))
+                    ' Every non-empty slot gets one item, known code or not.
+                    CHO_incident.Items.Add(New ItemData(CShort(EnrFiche.NumeroIncident(num_incident)), EnrFiche(num_incident).ToString))
 
-                        Me.TXT_incident.Visible = True
-                        ' The back and forward buttons read the record slot at the list position,
-                        ' so items must be added in slot order, one per slot.
-                        Me.TBX_incident.Visible = True
-                        Me.LBL_incident.Visible = True
-                        Me.CHO_incident.Visible = True
-                        Me.LBL_date_incident.Visible = True
-                        Me.CMD_incident_right.Visible = True
-                        ' Only slot 0, the latest incident, fills the visible fields at load.
-                        If num_incident = 0 Then
-                            CHO_incident.SelectedIndex = 0
-                            Me.TBX_incident.Text = EnrFiche(num_incident).ToString
-                            ' Only the text before the first "~" is shown. For "abc~12", InStr
-                            ' gives 4 and Left keeps "abc". An entry with no "~" makes Left get -1
-                            ' and throw.
+                    Me.TXT_incident.Visible = True
+                    ' The back and forward buttons read the record slot at the list position,
+                    ' so items must be added in slot order, one per slot.
+                    Me.TBX_incident.Visible = True
+                    Me.LBL_incident.Visible = True
+                    Me.CHO_incident.Visible = True
+                    Me.LBL_date_incident.Visible = True
+                    Me.CMD_incident_right.Visible = True
+                    ' Only slot 0, the latest incident, fills the visible fields at load.
+                    If num_incident = 0 Then
+                        CHO_incident.SelectedIndex = 0
+                        Me.TBX_incident.Text = EnrFiche(num_incident).ToString
+                        ' Only the text before the first "~" is shown. For "abc~12", InStr
+                        ' gives 4 and Left keeps "abc". An entry with no "~" makes Left get -1
+                        ' and throw.
+                        If trouve Then
                             Me.TXT_incident.Text = Microsoft.VisualBasic.Left(LST_INCID(i), InStr(LST_INCID(i), "~") - 1)
+                        Else
+                            Me.TXT_incident.Text = ""
                         End If
                     End If
                 End If
