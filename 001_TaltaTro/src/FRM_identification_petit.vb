@@ -356,14 +356,14 @@ Partial Public Class FRM_identification_petit
 				Prepare_ecran()
 			End If
 		Else
-			Dim newpage As Short
+			Dim newpage As Integer
 			Dim INPUT_bx1b As FRM_inputBx
 			INPUT_bx1b = New FRM_inputBx
 			INPUT_bx1b.LBL_question.Text = "No mere ?"
 			INPUT_bx1b.ShowDialog()
 			' Val of empty text is 0. The empty check must come first, so that a cancelled entry
 			' is not reported as an invalid number.
-			newpage = CShort(Val(INPUT_bx1b.NUM_valeur.Text))
+			newpage = CInt(Val(INPUT_bx1b.NUM_valeur.Text))
 			If INPUT_bx1b.NUM_valeur.Text = "" Then
 				Exit Sub
 			ElseIf newpage = 0 Then 

@@ -71,6 +71,7 @@ Public Class PetitTests
                     Sur(Of FRM_identification_petit)(Sub(f)
                                                          f.CMD_allera.PerformClick()
                                                          f.CMD_allera.PerformClick()
+                                                         f.CMD_allera.PerformClick()
                                                          Mere = f.NUM_mere.Text
                                                          Touche(f.NUM_a_sevrer, Keys.Escape)
                                                      End Sub),
@@ -79,6 +80,11 @@ Public Class PetitTests
                                             f.BUT_ok.PerformClick()
                                         End Sub),
                     Message("Entrez un no valide !"),
+                    Sur(Of FRM_inputBx)(Sub(f)
+                                            f.NUM_valeur.Text = "40000"
+                                            f.BUT_ok.PerformClick()
+                                        End Sub),
+                    Message("No mere inconnu !"),
                     Sur(Of FRM_inputBx)(Sub(f)
                                             f.NUM_valeur.Text = "103"
                                             f.BUT_ok.PerformClick()
