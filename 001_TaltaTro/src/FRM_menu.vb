@@ -35,9 +35,9 @@ Partial Public Class FRM_menu
         MNU_petit.Enabled = True
         Lecture_fichier_bandes()
         Pas_de_fiches = True
-        ' GetFiles returns an empty array when the folder has no files, and UBound of that is -1.
-        ' Any file at all in REP_PSION counts as having records.
-        If UBound(Directory.GetFiles(REP_PSION)) <> -1 Then
+        ' The record files are PORTEE.DAT and IDENT.DAT.
+        ' Either one present in REP_PSION counts as having records.
+        If File.Exists(REP_PSION + "PORTEE.DAT") Or File.Exists(REP_PSION + "IDENT.DAT") Then
             Pas_de_fiches = False
         End If
         If NB_TERM = 1 Then
@@ -85,7 +85,6 @@ Partial Public Class FRM_menu
             MNU_sorties.Enabled = (GESTION_REFORME Or GESTION_MORT Or GESTION_ELIMINATION)
             MNU_mort_cage.Enabled = SUIVI_MORTALITES_CAGE
             MNU_sevrage.Enabled = True
-            MNU_sorties.Enabled = True
             MNU_palpation.Enabled = True
             MNU_supprimer_bande.Enabled = True
             MNU_mort_jour.Enabled = True
@@ -694,10 +693,10 @@ Partial Public Class FRM_menu
 
         ' Vérifier si l'octet retour chariot est présent
         i = data.IndexOf(vbCr)
-        ' Only the first carriage-return-terminated reading is handled per event. For example,
-        ' with data = "12.5" & vbCr & "13.0" & vbCr, resultat is "12.5" and "13.0" & vbCr stays in
-        ' data until the next event fires.
-        If i > -1 Then
+        ' Every carriage-return-terminated reading is handled in turn. For example, with
+        ' data = "12.5" & vbCr & "13.0" & vbCr, "12.5" then "13.0" are displayed and data ends
+        ' empty.
+        While i > -1
 
             ' Récupérer le résultat (toutes les données reçues avant la touche retour chariot)
             Dim resultat As String = data.Substring(0, i)
@@ -711,7 +710,8 @@ Partial Public Class FRM_menu
             ' the thread that created them. It blocks this serial thread until the display call
             ' returns.
             Invoke(delg, New Object() {resultat})
-        End If
+            i = data.IndexOf(vbCr)
+        End While
 
     End Sub
 
