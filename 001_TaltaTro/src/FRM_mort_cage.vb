@@ -269,7 +269,7 @@ Public Class FRM_mort_cage
                 Me.Text = "Morts cages"
                 LBL_titre.Text = "Sauvegarde des donnees"
                 FRA_patience.Visible = True
-                nom_fichier = "MC" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE
+                nom_fichier = "MC" & Format(DATE_ACTIVE, "ddMMyy") & "." & Complete_gauche(NO_BANDE_ACTIVE, 3, "0"c)
                 Call Met_a_jour_repertoire(nom_fichier)
                 ' The table is released and left as a single empty slot.
                 TMORTCAGE = Nothing
