@@ -174,7 +174,7 @@ Public Class FRM_pesee_eng
             Next
             If ct <> 0 Then
                 'Calcul GMQ
-                If DATE_ACTIVE <> date_ref Then
+                If ct_pd_prec <> 0 And DATE_ACTIVE <> date_ref Then
                     jours = DateDiff("d", date_ref, DATE_ACTIVE)
                     NUM_gmq.Text = Format((pd / ct - pds_tot_prec / ct_pd_prec) / jours, "0.0")
                 End If
@@ -249,7 +249,7 @@ Public Class FRM_pesee_eng
                 fichier_arc = True
                 fichiers = System.IO.Directory.GetFiles(REP_PSION)
                 For m = 0 To fichiers.Length - 1
-                    If InStr(fichiers(m), "PG") <> 0 And InStr(fichiers(m), "." & NO_BANDE_ACTIVE) <> 0 Then
+                    If InStr(fichiers(m), "PG") <> 0 And fichiers(m).EndsWith("." & NO_BANDE_ACTIVE) Then
 
                         acc_salle = InStrRev(fichiers(m), "\")
                         nom_fichier_copie = Mid(fichiers(m), acc_salle + 1)
@@ -380,6 +380,7 @@ Public Class FRM_pesee_eng
         ' Collects the distinct rooms; Salle has slots 1 to 10, so this assumes no more than ten
         ' rooms.
         For i = 1 To MAX_P
+            If TPESEEENG(i).PoidsCage <> 0 Then Modif = True
             Dim trouv As Boolean
             trouv = False
             j = 1

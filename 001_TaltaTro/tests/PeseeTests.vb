@@ -147,6 +147,17 @@ Public Class PeseeTests
         Assert.Equal(2000.0, TypPeseeEng.GetInstance(Fichier("CENG012.DAT"), 1).PoidsPrec)
         Assert.Equal(1500.0, TypPeseeEng.GetInstance(Fichier("CENG012.DAT"), 2).PoidsPrec)
         Assert.Contains("PG151226.012", Lignes("REP.TXT"))
+
+        ' Reopened the same day, the first cage cleared and closed: the other weights stay.
+        Depuis_menu(Function(m) m.MNU_pesee_bande,
+                    Bande(4, "15/12/2026"),
+                    Sur(Of FRM_pesee_eng)(Sub(f)
+                                              f.NUM_poids_cage.Text = ""
+                                              f.CMD_fermer.PerformClick()
+                                          End Sub),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes),
+                    Message("Poids moyen cages"))
+        Assert.Equal(12000.0, TypPeseeEng.GetInstance(Fichier("PG151226.012"), 2).PoidsCage)
     End Sub
 
     <Fact>
