@@ -39,7 +39,7 @@ Public Class FRM_pesee_int
         If Thinit.TPESEEINT(Page).PoidsPetit <> 0 Then
             If Thinit.ESPECE = "PORCS" Then
                 ' This converts grams back to kilograms for display, so 1250 shows as 1.25.
-                NUM_poids.Text = Microsoft.VisualBasic.Val(Thinit.TPESEEINT(Page).PoidsPetit) / 1000
+                NUM_poids.Text = Microsoft.VisualBasic.Trim(Microsoft.VisualBasic.Str(Microsoft.VisualBasic.Val(Thinit.TPESEEINT(Page).PoidsPetit) / 1000))
             Else
                 NUM_poids.Text = Thinit.TPESEEINT(Page).PoidsPetit
             End If
@@ -251,6 +251,10 @@ Public Class FRM_pesee_int
             Nb_P = i
             br.Close()
 
+        Else
+            Thinit.TPESEEINT = Nothing
+            ReDim Thinit.TPESEEINT(1)
+            Thinit.TPESEEINT(1) = New TypPeseeInt
         End If
 
         'on ecrase le fichier repertoire avec le contenu du fichier binaire
