@@ -352,7 +352,7 @@ Public Class FRM_pesee_precheptel
         Dim i As Integer
         Dim CptPoidsTot As Double = 0
         Dim CptPesee As Integer = 0
-        Dim CptPoidsPrec As Integer = 0
+        Dim CptPoidsPrec As Double = 0
         Dim CptPeseePrec As Integer = 0
 
         For i = 1 To NbPages
