@@ -4,7 +4,7 @@ Public Class FRM_poids
     Private Rafraichir As Boolean = True 'Pour savoir si l'on doit rafraichir la page
 
     Private Sub NUM_poids_portee_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUM_poids_portee.GotFocus
-        If MODELE_BALANCE <> "Aucune" Then Lecture_serie(NUM_poids_portee, FRM_menu.SEP_poids)
+        If MODELE_BALANCE <> "_Aucune" Then Lecture_serie(NUM_poids_portee, FRM_menu.SEP_poids)
     End Sub
 
     ''' <summary>
