@@ -291,7 +291,7 @@ Public Class FRM_poidsv
                     End If
 
                     'Ouverture du fichier des pesées
-                    fichier = File.Open(REP_PSION + "PV" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, FileMode.Create, FileAccess.Write)
+                    fichier = File.Open(REP_PSION + "PV" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, FileMode.OpenOrCreate, FileAccess.Write)
                     Ecr_binaire = New BinaryWriter(fichier)
                     ' Record numbers are 1-based, so index i is written as i + 1.
                     TPESEEV(i).PutInstance(Ecr_binaire, CInt(i + 1))
@@ -312,7 +312,7 @@ Public Class FRM_poidsv
                 TPESEEV(MAX_PV) = New TypPeseeInt(CInt(NO_BANDE(RANG_BANDE_ACTIVE) & NUM_petit.Text), NUM_puce.Text, CShort(CInt(NUM_poids.Text)), CShort(0))
 
                 'Ouverture du fichier des pesées
-                fichier = File.Open(REP_PSION + "PV" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, FileMode.Create, FileAccess.Write)
+                fichier = File.Open(REP_PSION + "PV" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, FileMode.OpenOrCreate, FileAccess.Write)
                 Ecr_binaire = New BinaryWriter(fichier)
                 TPESEEV(MAX_PV).PutInstance(Ecr_binaire, CInt(MAX_PV + 1))
                 Ecr_binaire.Close()
