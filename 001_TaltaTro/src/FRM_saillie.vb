@@ -222,7 +222,7 @@ Public Class FRM_saillie
         ' in the list.
         If PLANNING_ACCOUPLEMENT Then
             If Not Val(NUM_male1.Text) = 0 And nbMale > 1 Then
-                If NUM_insem.Text = "X" Then
+                If NUM_insem.Text = "1" Then
                     NUM_male1.Visible = False
                     LBL_male1.Visible = True
                     NUM_cbx_male.Visible = True
@@ -382,7 +382,7 @@ Public Class FRM_saillie
                     Me.Text = "Saillie"
                     LBL_titre.Text = "Sauvegarde des donnees"
                     FRA_patience.Visible = True
-                    nom_fichier = "SA" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE
+                    nom_fichier = "SA" & Format(DATE_ACTIVE, "ddMMyy") & "." & Complete_gauche(NO_BANDE_ACTIVE, 3, "0"c)
 
                     ' The "@S" file is copied from the working file right after Load builds it, so
                     ' it holds the records as first built from the band file. Compare_fichiers
