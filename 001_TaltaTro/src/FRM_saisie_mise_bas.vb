@@ -811,6 +811,7 @@ Public Class FRM_saisie_mise_bas
                         '---> Creer un tmpBandeDetail
                         Dim Cage_mb As TypCage
                         Cage_mb = TypCage.GetInstance(Brd_femelle, iii)
+                        Mise_bas_ecran = New TypMise_bas
                         Mise_bas_ecran.NumCage = Cage_mb.NumCage
                         Mise_bas_ecran.NumSalle = Cage_mb.NumSalle
                         Mise_bas_ecran.NumBatiment = Cage_mb.NumBatiment
