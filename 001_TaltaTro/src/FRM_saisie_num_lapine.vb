@@ -54,6 +54,7 @@ Partial Public Class FRM_saisie_num_lapine
                 fiche.LBL_no_mere.Text = NUM_lapine.Text
                 fiche.ZLB_rang.Text = IDX_portee(rang).Rang
                 fiche.ShowDialog()
+                fiche.Dispose()
             Else
                 rang = Recherche_rang_lapine(Val(NUM_lapine.Text), "I")
                 If rang = 0 Then
@@ -63,6 +64,7 @@ Partial Public Class FRM_saisie_num_lapine
                     fiche_lapine.LBL_titre_form.Text = "Infos mere"
                     fiche_lapine.LBL_no_mere.Text = NUM_lapine.Text
                     fiche_lapine.ShowDialog()
+                    fiche_lapine.Dispose()
                 End If
             End If
 
@@ -88,6 +90,7 @@ Partial Public Class FRM_saisie_num_lapine
                         fiche.LBL_no_mere.Text = no_lapine
                         fiche.ZLB_rang.Text = IDX_portee(rang).Rang
                         fiche.ShowDialog()
+                        fiche.Dispose()
                     Else
                         rang = Recherche_rang_lapine(Val(no_lapine), "I")
                         If rang = 0 Then
@@ -97,6 +100,7 @@ Partial Public Class FRM_saisie_num_lapine
                             fiche_lapine.LBL_titre_form.Text = "Infos mere"
                             fiche_lapine.LBL_no_mere.Text = no_lapine
                             fiche_lapine.ShowDialog()
+                            fiche_lapine.Dispose()
                         End If
                     End If
                 Else 'si cage pas definie comme lapine en  maternité
