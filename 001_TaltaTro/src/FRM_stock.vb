@@ -12,6 +12,7 @@ Public Class FRM_stock
     ''' day's file.
     ''' </summary>
     Dim Page As Short
+    Dim Nouvelle_page As Boolean
     Dim nomFichier As String
 
 #Region " Code généré par le Concepteur Windows Form "
@@ -43,9 +44,10 @@ Public Class FRM_stock
             End If
             ' The entry is rewritten only when the quantity has changed. The silo and opening or
             ' closing flag are updated in memory either way.
-            If CInt(NUM_stock.Text) <> TSTOCK(Page).stock Then
+            If CInt(NUM_stock.Text) <> TSTOCK(Page).stock Or Nouvelle_page Then
                 TSTOCK(Page).stock = CInt(NUM_stock.Text)
                 ErSTOCK = True
+                Nouvelle_page = False
             End If
         End If
         If ErSTOCK Then
@@ -115,7 +117,11 @@ Public Class FRM_stock
     Private Sub FRM_stock_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The current entry is saved before the question, so it is kept even when the user answers
         ' No.
-        Enregistre_ecran()
+        If Page = 0 Then
+            If TBX_silo.Text <> "" And NUM_stock.Text <> "" Then CMD_valider_Click(sender, e)
+        Else
+            Enregistre_ecran()
+        End If
         If MessageBox.Show("Voulez-vous quitter ?", "", _
                 MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
                 MessageBoxDefaultButton.Button1) = DialogResult.No Then
@@ -142,7 +148,7 @@ Public Class FRM_stock
             lecture.Close()
 
             ' Selecting the first silo fires SelectedIndexChanged, which copies it into TBX_silo.
-            CHO_silo.SelectedIndex = 0
+            If CHO_silo.Items.Count > 0 Then CHO_silo.SelectedIndex = 0
             If CHO_silo.Items.Count > 1 Then
                 CMD_silo_right.Visible = True
             Else
@@ -230,6 +236,7 @@ Public Class FRM_stock
             Page = MAX
             ReDim Preserve TSTOCK(MAX)
             TSTOCK(MAX) = New TypStock
+            Nouvelle_page = True
         End If
         Enregistre_ecran()
     End Sub
@@ -244,8 +251,8 @@ Public Class FRM_stock
         Next l
         MAX = CShort(MAX - 1)
         Fichier_ecrire_tout_ST("ST" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE)
-        ' Deleting the last entry leaves Page on the new last entry.
-        If Page > MAX Then Page = MAX
+        ' Page then moves to a remaining entry of the same silo and option, or to a new entry.
+        If Not Cherche_stock() Then Page = 0
         Prepare_ecran()
     End Sub
 

@@ -29,7 +29,8 @@ Public Class StockTests
         Assert.Equal(300S, Stock(2).stock)
         Assert.Contains("ST151226.001", Lignes("REP.TXT"))
 
-        ' Then: delete the second, Valider without quantity, and close with a quantity not validated.
+        ' Then: delete the second, Valider without quantity, and close with a quantity not yet
+        ' validated, which closing appends.
         Depuis_menu(Function(m) m.MNU_stocks,
                     Bande(1, "15/12/2026"),
                     Sur(Of FRM_stock)(Sub(f)
@@ -45,9 +46,12 @@ Public Class StockTests
                                       End Sub),
                     Message("Le stock doit être saisi !"),
                     Message("Voulez-vous quitter ?", DialogResult.Yes))
-        Assert.Equal(14, Octets("ST151226.001").Length)
+        Assert.Equal(2 * 14, Octets("ST151226.001").Length)
         Assert.Equal("SILO 1", Stock(1).codeSilo)
         Assert.Equal(1S, Stock(1).ouverture)
+        Assert.Equal("SILO 1", Stock(2).codeSilo)
+        Assert.Equal(0S, Stock(2).ouverture)
+        Assert.Equal(5S, Stock(2).stock)
     End Sub
 
     <Fact>
