@@ -42,6 +42,7 @@ Public Class FRM_APropos
         Else
             LAB_version.Text = "Version 1.2.0"
         End If
+        Crayon.Dispose()
     End Sub
     ''' <summary>
     ''' The button holds focus and KeyPreview is not set, so its KeyDown is handled here too, or
