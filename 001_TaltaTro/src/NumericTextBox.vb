@@ -54,7 +54,7 @@ Public Class NumericTextBox
         Dim prem, snd As String
         Dim icpt As Short
         Dim ok As Boolean = False 'ok si le caractere entré est un caractère "autorisé"
-        Dim somme As Long
+        Dim somme As Double
         'si il n'y a pas de tabChar , tant mieux on gagne une itération
         'et Interaction.Isnothing() marche aussi avec un tableau
         If Not IsNothing(_tabChar) Then
