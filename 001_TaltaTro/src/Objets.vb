@@ -124,8 +124,11 @@ Public Class TypIncident
         ' closes the file, so use the BinaryWriter overload for many records.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.OpenOrCreate, FileAccess.Write)
         Dim bw As System.IO.BinaryWriter = New System.IO.BinaryWriter(fs)
-        PutInstance(bw, i)
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            bw.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -151,8 +154,12 @@ Public Class TypIncident
         ' of the file makes BinaryReader throw EndOfStreamException.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.Open, FileAccess.Read)
         Dim br As System.IO.BinaryReader = New System.IO.BinaryReader(fs)
-        Dim uneInstance As TypIncident = GetInstance(br, i)
-        br.Close()
+        Dim uneInstance As TypIncident = Nothing
+        Try
+            uneInstance = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return uneInstance
     End Function
 
@@ -206,8 +213,11 @@ Public Class TypRenum
         ' untouched.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.OpenOrCreate, FileAccess.Write)
         Dim bw As System.IO.BinaryWriter = New System.IO.BinaryWriter(fs)
-        PutInstance(bw, i)
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            bw.Close()
+        End Try
     End Sub
 
     Public Shared Function GetInstance(ByVal br As System.IO.BinaryReader, ByVal i As Integer) As TypRenum
@@ -222,8 +232,12 @@ Public Class TypRenum
         ' Throws if the file is missing or record i lies past its end.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.Open, FileAccess.Read)
         Dim br As System.IO.BinaryReader = New System.IO.BinaryReader(fs)
-        Dim uneInstance As TypRenum = GetInstance(br, i)
-        br.Close()
+        Dim uneInstance As TypRenum = Nothing
+        Try
+            uneInstance = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return uneInstance
     End Function
 
@@ -453,8 +467,11 @@ Public Class TypMesure
         ' every call.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.OpenOrCreate, FileAccess.Write)
         Dim bw As System.IO.BinaryWriter = New System.IO.BinaryWriter(fs)
-        PutInstance(bw, i)
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            bw.Close()
+        End Try
     End Sub
 
     Public Shared Function GetInstance(ByRef br As System.IO.BinaryReader, ByVal i As Integer) As TypMesure
@@ -478,8 +495,12 @@ Public Class TypMesure
         ' Throws if the file is missing or record i lies past its end.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.Open, FileAccess.Read)
         Dim br As System.IO.BinaryReader = New System.IO.BinaryReader(fs)
-        Dim uneInstance As TypMesure = GetInstance(br, i)
-        br.Close()
+        Dim uneInstance As TypMesure = Nothing
+        Try
+            uneInstance = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return uneInstance
     End Function
 
@@ -860,8 +881,11 @@ Public Class TypMise_bas
         ' closed on every call.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.OpenOrCreate, FileAccess.Write)
         Dim bw As System.IO.BinaryWriter = New System.IO.BinaryWriter(fs)
-        PutInstance(bw, i)
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            bw.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Reads the fields in exactly the order PutInstance writes them. Reordering or retyping
@@ -888,8 +912,8 @@ Public Class TypMise_bas
         Dim nbAd As Short = br.ReadInt16
         Dim nbPass As Short = br.ReadInt16
         Dim nbV As Short = br.ReadInt16
-        Dim poidF As Short = br.ReadInt32
-        Dim poidP As Short = br.ReadInt32
+        Dim poidF As Integer = br.ReadInt32
+        Dim poidP As Integer = br.ReadInt32
         Dim moment As Short = br.ReadInt16
         Dim codeF As Short = br.ReadInt16
         Dim codeO As Short = br.ReadInt16
@@ -910,8 +934,12 @@ Public Class TypMise_bas
         ' Throws if the file is missing or record i lies past its end.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.Open, FileAccess.Read)
         Dim br As System.IO.BinaryReader = New System.IO.BinaryReader(fs)
-        Dim uneInstance As TypMise_bas = GetInstance(br, i)
-        br.Close()
+        Dim uneInstance As TypMise_bas = Nothing
+        Try
+            uneInstance = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return uneInstance
     End Function
 
@@ -1158,8 +1186,11 @@ Public Class TypMort
         ' closed on every call.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.OpenOrCreate, FileAccess.Write)
         Dim bw As System.IO.BinaryWriter = New System.IO.BinaryWriter(fs)
-        PutInstance(bw, i)
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            bw.Close()
+        End Try
     End Sub
 
     Public Shared Function GetInstance(ByRef br As System.IO.BinaryReader, ByVal i As Integer) As TypMort
@@ -1189,8 +1220,12 @@ Public Class TypMort
         ' Throws if the file is missing or record i lies past its end.
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, FileMode.Open, FileAccess.Read)
         Dim br As System.IO.BinaryReader = New System.IO.BinaryReader(fs)
-        Dim uneInstance As TypMort = GetInstance(br, i)
-        br.Close()
+        Dim uneInstance As TypMort = Nothing
+        Try
+            uneInstance = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return uneInstance
     End Function
 
