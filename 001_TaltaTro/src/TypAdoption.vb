@@ -128,10 +128,12 @@ Public Class TypAdoption
         bw = New System.IO.BinaryWriter(fs)
 
         'write to file
-        PutInstance(bw, i)
-
-        ' close files
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            ' close files
+            bw.Close()
+        End Try
 
     End Sub
 
@@ -181,10 +183,12 @@ Public Class TypAdoption
         br = New System.IO.BinaryReader(fs)
 
         'read from file
-        enr = GetInstance(br, i)
-
-        'close file
-        br.Close()
+        Try
+            enr = GetInstance(br, i)
+        Finally
+            'close file
+            br.Close()
+        End Try
 
         Return enr
 
