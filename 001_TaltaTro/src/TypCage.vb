@@ -83,11 +83,13 @@ Public Class TypCage
             System.IO.File.Open(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         br = New System.IO.BinaryReader(fs)
 
-        'read from file
-        enr = GetInstance(br, i)
-
-        'close file
-        br.Close()
+        Try
+            'read from file
+            enr = GetInstance(br, i)
+        Finally
+            'close file
+            br.Close()
+        End Try
 
         Return enr
 
@@ -131,11 +133,13 @@ Public Class TypCage
             System.IO.File.Open(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Write)
         bw = New System.IO.BinaryWriter(fs)
 
-        'write to file
-        PutInstance(bw, i)
-
-        ' close files
-        bw.Close()
+        Try
+            'write to file
+            PutInstance(bw, i)
+        Finally
+            ' close files
+            bw.Close()
+        End Try
 
     End Sub
     ' sauvegarder l'instance
