@@ -151,10 +151,12 @@ ByVal codeOp As Short)
         br = New System.IO.BinaryReader(fs)
 
         'read from file
-        enr = GetInstance(br, i)
-
-        'close file
-        br.Close()
+        Try
+            enr = GetInstance(br, i)
+        Finally
+            'close file
+            br.Close()
+        End Try
 
         Return enr
 
