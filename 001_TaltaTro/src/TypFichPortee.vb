@@ -255,12 +255,13 @@ Public Class TypFichPortee
         ' the last full record throws EndOfStreamException.
         Dim fs As FileStream = File.Open(fileName, FileMode.Open, FileAccess.Read)
         br = New BinaryReader(fs)
-
-        ' Read & Return the required instance
-        text = GetInstance(br, i)
-
-        ' Finished, so close the input stream
-        br.Close()
+        Try
+            ' Read & Return the required instance
+            text = GetInstance(br, i)
+        Finally
+            ' Finished, so close the input stream
+            br.Close()
+        End Try
 
         Return text
     End Function
