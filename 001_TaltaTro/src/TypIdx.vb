@@ -157,10 +157,12 @@ Public Class TypIdx
         br = New BinaryReader(fs)
 
         ' Read & Return the required instance
-        text = GetInstance(br, i)
-
-        ' Finished, so close the input stream
-        br.Close()
+        Try
+            text = GetInstance(br, i)
+        Finally
+            ' Finished, so close the input stream
+            br.Close()
+        End Try
 
         Return text
     End Function
