@@ -147,10 +147,12 @@ Public Class TypMortCage
 
     Public Shared Function GetInstance(ByVal fileName As String, ByVal i As Integer) As TypMortCage
         ' The file must exist. A slot beyond its end raises EndOfStreamException.
-        Dim fs As IO.FileStream = IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read)
-        Dim br As New IO.BinaryReader(fs)
-        Dim mortCage = GetInstance(br, i)
-        br.Close()
-        Return mortCage
+        Using fs As IO.FileStream = IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read)
+            Using br As New IO.BinaryReader(fs)
+                Dim mortCage = GetInstance(br, i)
+                br.Close()
+                Return mortCage
+            End Using
+        End Using
     End Function
 End Class
