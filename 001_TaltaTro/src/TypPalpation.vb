@@ -228,10 +228,13 @@ Public Class TypPalpation
         Dim br As New System.IO.BinaryReader(f)
 
         'Récupère la valeur
-        Dim res As TypPalpation = GetInstance(br, i)
-
-        'Ferme le fichier
-        br.Close()
+        Dim res As TypPalpation
+        Try
+            res = GetInstance(br, i)
+        Finally
+            'Ferme le fichier
+            br.Close()
+        End Try
 
         'Renvoie le résultat
         Return res
