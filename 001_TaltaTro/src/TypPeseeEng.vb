@@ -184,7 +184,7 @@ Public Class TypPeseeEng
             datePrec = Fichier.fromOldDate(br.ReadDouble).Date
             poidsCage = br.ReadInt32
             codeOp = br.ReadInt16
-            Return New TypPeseeEng(numBat, numSalle, numCage, cageHaute, nbPetits, poidsPrec, datePrec, poidsCage)
+            Return New TypPeseeEng(numBat, numSalle, numCage, cageHaute, nbPetits, poidsPrec, datePrec, poidsCage, codeOp)
         Catch ex As Exception
             Return New TypPeseeEng()
         End Try
