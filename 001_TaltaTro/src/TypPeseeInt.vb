@@ -153,10 +153,13 @@ Public Class TypPeseeInt
         Dim br As New System.IO.BinaryReader(f)
 
         'Récupère la valeur
-        Dim res As TypPeseeInt = GetInstance(br, i)
-
-        'Ferme le fichier
-        br.Close()
+        Dim res As TypPeseeInt = Nothing
+        Try
+            res = GetInstance(br, i)
+        Finally
+            'Ferme le fichier
+            br.Close()
+        End Try
 
         'Renvoie le résultat
         Return res
