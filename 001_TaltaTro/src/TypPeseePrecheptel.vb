@@ -123,6 +123,7 @@ Public Class TypPeseePrecheptel
 		datePrec = Fichier.fromOldDate(br.ReadDouble).Date
 		codeOp = br.ReadInt16
 		nouvelInstanceTypPeseePrecheptel = New TypPeseePrecheptel(effectif, valeur, poidsPrec, datePrec)
+		nouvelInstanceTypPeseePrecheptel.CodeOperateur = codeOp
 		GetInstance = nouvelInstanceTypPeseePrecheptel
 	End Function
 
@@ -132,8 +133,11 @@ Public Class TypPeseePrecheptel
 		Dim br As New System.IO.BinaryReader(fs)
 		Dim nouvelleInstanceTypPeseePrecheptel As TypPeseePrecheptel
 
-		nouvelleInstanceTypPeseePrecheptel = GetInstance(br, i)
-		br.Close()
+		Try
+			nouvelleInstanceTypPeseePrecheptel = GetInstance(br, i)
+		Finally
+			br.Close()
+		End Try
 		Return nouvelleInstanceTypPeseePrecheptel
 	End Function
 End Class
