@@ -205,9 +205,9 @@ Public Class TypPortee
         Dim conf As Short = br.ReadInt16
         Dim nbNesVifs As Short = br.ReadInt16
         Dim nbNesMorts As Short = br.ReadInt16
-        Dim nbElimines As Short = br.ReadInt16
         Dim nbAdoptes As Short = br.ReadInt16
         Dim nbPasses As Short = br.ReadInt16
+        Dim nbElimines As Short = br.ReadInt16
         Dim nbSevres As Short = br.ReadInt16
 
         Dim res As New TypPortee(numFemelle, numBande, numSaillie, numMale, conf, _
@@ -225,10 +225,13 @@ Public Class TypPortee
         Dim br As New System.IO.BinaryReader(f)
 
         'Récupère la valeur
-        Dim res As TypPortee = GetInstance(br, i)
-
-        'Ferme le fichier
-        br.Close()
+        Dim res As TypPortee
+        Try
+            res = GetInstance(br, i)
+        Finally
+            'Ferme le fichier
+            br.Close()
+        End Try
 
         'Renvoie le résultat
         Return res
