@@ -376,10 +376,14 @@ Public Class TypPorteeDetail2
         ' FileMode.Open throws when the file does not exist.
         f = System.IO.File.Open(fileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim br As New System.IO.BinaryReader(f)
-        'Lecture
-        Dim res As TypPorteeDetail2 = GetInstance(br, i)
-        'Fermeture
-        br.Close()
+        Dim res As TypPorteeDetail2 = Nothing
+        Try
+            'Lecture
+            res = GetInstance(br, i)
+        Finally
+            'Fermeture
+            br.Close()
+        End Try
         Return res
     End Function
 
