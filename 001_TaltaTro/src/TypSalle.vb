@@ -57,8 +57,12 @@ Public Class TypSalle
     Public Shared Function GetInstance(ByVal fileName As String, ByVal i As Short) As TypSalle
         Dim fs As IO.FileStream = IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim br As New IO.BinaryReader(fs)
-        Dim salle = GetInstance(br, i)
-        br.Close()
+        Dim salle As TypSalle
+        Try
+            salle = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return salle
     End Function
 End Class
