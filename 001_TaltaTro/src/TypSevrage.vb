@@ -264,9 +264,12 @@ Public Class TypSevrage
         ' The file must exist. A slot past its end raises EndOfStreamException.
         Dim fs As IO.FileStream = IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim br As New IO.BinaryReader(fs)
-        Dim sevrage = GetInstance(br, i)
-        br.Close()
-        Return sevrage
+        Try
+            Dim sevrage = GetInstance(br, i)
+            Return sevrage
+        Finally
+            br.Close()
+        End Try
     End Function
 
 End Class
