@@ -211,8 +211,11 @@ Public Class TypSortie
         ' OpenOrCreate neither truncates nor requires the file, so the other slots are kept.
         Dim fs As IO.FileStream = IO.File.Open(fileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
         Dim bw As New IO.BinaryWriter(fs)
-        PutInstance(bw, i)
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            bw.Close()
+        End Try
     End Sub
 
     Public Shared Function GetInstance(ByVal br As IO.BinaryReader, ByVal i As Integer) As TypSortie
@@ -250,8 +253,12 @@ Public Class TypSortie
         ' The file must exist. A slot beyond its end raises EndOfStreamException.
         Dim fs As IO.FileStream = IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim br As New IO.BinaryReader(fs)
-        Dim sortie = GetInstance(br, i)
-        br.Close()
+        Dim sortie As TypSortie
+        Try
+            sortie = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return sortie
     End Function
 End Class
