@@ -76,9 +76,12 @@ Public Class TypStock
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
         Dim bw As New System.IO.BinaryWriter(fs)
 
-        PutInstance(bw, i)
-        ' Closing the writer also closes the file stream.
-        bw.Close()
+        Try
+            PutInstance(bw, i)
+        Finally
+            ' Closing the writer also closes the file stream.
+            bw.Close()
+        End Try
     End Sub
 
     Public Shared Function GetInstance(ByRef br As System.IO.BinaryReader, ByVal pos As Integer) As TypStock
@@ -105,9 +108,12 @@ Public Class TypStock
     Public Shared Function GetInstance(ByVal fileName As String, ByVal i As Integer) As TypStock
         Dim fs As System.IO.FileStream = System.IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim br As New System.IO.BinaryReader(fs)
-        Dim nouvelleInstanceTypStock As TypStock = GetInstance(br, i)
-
-        br.Close()
+        Dim nouvelleInstanceTypStock As TypStock = Nothing
+        Try
+            nouvelleInstanceTypStock = GetInstance(br, i)
+        Finally
+            br.Close()
+        End Try
         Return nouvelleInstanceTypStock
     End Function
 End Class
