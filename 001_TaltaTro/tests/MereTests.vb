@@ -73,8 +73,6 @@ Public Class MereTests
             End Sub
         Depuis_menu(Function(m) m.MNU_incident,
                     Sur(Of FRM_incident)(Sub(f)
-                                             ' The screen fills its lists in Activated, still queued.
-                                             Application.DoEvents()
                                              Incident(f, "101", 0)
                                              f.CMD_valider.PerformClick()
                                              Incident(f, "102", 1)

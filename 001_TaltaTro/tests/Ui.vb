@@ -82,6 +82,10 @@ Friend Module Ui
                         Dessus.BeginInvoke(New MethodInvoker(
                             Sub()
                                 Try
+                                    ' A screen's Activated may still be queued: it runs first.
+                                    Minuteur.Stop()
+                                    Application.DoEvents()
+                                    Minuteur.Start()
                                     Etape.Action(Dessus)
                                 Catch ex As Exception
                                     If Erreur Is Nothing Then Erreur = ex
