@@ -162,7 +162,7 @@ Public Class FRM_entree
                 ' For PORCS the weight is stored in thousandths, so 1500 is shown as 1.5.
                 If TENTREE(Rang).PoidsFemelle Then
                     If ESPECE = "PORCS" Then
-                        NUM_poids.Text = CType(TENTREE(Rang).PoidsFemelle / 1000, String)
+                        NUM_poids.Text = Trim(Str(TENTREE(Rang).PoidsFemelle / 1000))
                     Else
                         NUM_poids.Text = CType(TENTREE(Rang).PoidsFemelle, String)
                     End If

@@ -43,7 +43,7 @@ Public Class FRM_pesee_eng
         If Thinit.ESPECE = "PORCS" Then
             If TPESEEENG(Page).PoidsCage <> 0 Then
                 ' A zero weight is shown as an empty field rather than 0.
-                NUM_poids_cage.Text = TPESEEENG(Page).PoidsCage / 1000
+                NUM_poids_cage.Text = Trim(Str(TPESEEENG(Page).PoidsCage / 1000))
             Else
                 NUM_poids_cage.Text = ""
             End If

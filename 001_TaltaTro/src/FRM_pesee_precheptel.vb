@@ -69,7 +69,7 @@ Public Class FRM_pesee_precheptel
 
         If ESPECE = "PORCS" Then
             If TPESEEPRECH(Page).Valeur <> 0 Then
-                NUM_poids_cage.Text = TPESEEPRECH(Page).Valeur / 1000
+                NUM_poids_cage.Text = Trim(Str(TPESEEPRECH(Page).Valeur / 1000))
             Else
                 NUM_poids_cage.Text = ""
             End If

@@ -254,7 +254,7 @@ Public Class FRM_saillie
         ' A stored weight of 0 is shown blank. A pig weight of 85500 is shown as "85.5".
         If TSAILLIE(Page).PoidsFemelle <> 0 Then
             If ESPECE = "PORCS" Then
-                NUM_poids.Text = CStr(TSAILLIE(Page).PoidsFemelle / 1000)
+                NUM_poids.Text = Trim(Str(TSAILLIE(Page).PoidsFemelle / 1000))
             Else
                 NUM_poids.Text = CStr(TSAILLIE(Page).PoidsFemelle)
             End If

@@ -176,7 +176,7 @@ Partial Public Class FRM_sevrage
                 Else
                     ' Grams are shown as kilograms for pigs, for example 2350 becomes 2.35. A zero
                     ' weight is shown as blank.
-                    NUM_poids_lapine.Text = CStr(TSEVRAGE(Page).PoidsFemelle / 1000)
+                    NUM_poids_lapine.Text = Trim(Str(TSEVRAGE(Page).PoidsFemelle / 1000))
                 End If
             Else
                 NUM_poids_lapine.Text = ""
@@ -188,7 +188,7 @@ Partial Public Class FRM_sevrage
                 If ESPECE = "LAPINS" Then
                     NUM_poids_portee.Text = CStr(TSEVRAGE(Page).PoidsPortee)
                 Else
-                    NUM_poids_portee.Text = CStr(TSEVRAGE(Page).PoidsPortee / 1000)
+                    NUM_poids_portee.Text = Trim(Str(TSEVRAGE(Page).PoidsPortee / 1000))
                 End If
             Else
                 NUM_poids_portee.Text = ""

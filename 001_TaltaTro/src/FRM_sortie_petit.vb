@@ -353,8 +353,8 @@ Public Class FRM_sortie_petit
                 DAT_sortie.Text = TSORTIEP(iRang).DateSortie
                 ' For PORCS the weights are stored in grams and shown in kilos, as typed.
                 If ESPECE = "PORCS" Then
-                    NUM_poids.Text = CType(TSORTIEP(iRang).Poids / 1000, String)
-                    NUM_refus.Text = CType(TSORTIEP(iRang).Refus / 1000, String)
+                    NUM_poids.Text = Trim(Str(TSORTIEP(iRang).Poids / 1000))
+                    NUM_refus.Text = Trim(Str(TSORTIEP(iRang).Refus / 1000))
                 Else
                     NUM_poids.Text = TSORTIEP(iRang).Poids
                     NUM_refus.Text = TSORTIEP(iRang).Refus
