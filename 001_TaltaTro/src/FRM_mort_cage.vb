@@ -400,7 +400,7 @@ Public Class FRM_mort_cage
         FRA_patience.Visible = False
     End Sub
 
-    Private Sub Saisie_mise_bas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CMD_fermer.KeyDown, Me.KeyDown, CMD_precedent.KeyDown, CMD_allera.KeyDown, CMD_suivant.KeyDown, NUM_morts.KeyDown
+    Private Sub Mort_cage_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CMD_fermer.KeyDown, Me.KeyDown, CMD_precedent.KeyDown, CMD_allera.KeyDown, CMD_suivant.KeyDown, NUM_morts.KeyDown
         ' Every key is marked handled, so arrows, Enter and function keys are not processed
         ' further by the control.
         e.Handled = True

@@ -100,7 +100,7 @@ Public Class FRM_pesee_precheptel
         Refresh()
     End Sub
 
-    Private Sub FRM_pesee_eng_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub FRM_pesee_precheptel_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' The screen is written to the file before the question, so the current page is saved even
         ' if the user cancels the close.
         Enregistre_ecran()
@@ -136,7 +136,7 @@ Public Class FRM_pesee_precheptel
         End If
     End Sub
 
-    Private Sub FRM_pesee_eng_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown, NUM_nb_petits.KeyDown, CMD_precedent.KeyDown, CMD_suivant.KeyDown, CMD_fermer.KeyDown
+    Private Sub FRM_pesee_precheptel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown, NUM_nb_petits.KeyDown, CMD_precedent.KeyDown, CMD_suivant.KeyDown, CMD_fermer.KeyDown
         Select Case e.KeyCode
             Case Keys.Up
                 e.Handled = True
@@ -170,7 +170,7 @@ Public Class FRM_pesee_precheptel
     '-----------------------------------------------------------------------------
     ' Fonction appelee au Chargement de la Form
     '-----------------------------------------------------------------------------
-    Private Sub FRM_pesee_eng_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FRM_pesee_precheptel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim rUS_i As Integer
 
 
@@ -321,7 +321,7 @@ Public Class FRM_pesee_precheptel
             Case Else
                 ' Keys other than Enter go to the form handler, so arrows, F2 and Escape behave
                 ' the same in the weight field.
-                FRM_pesee_eng_KeyDown(sender, e)
+                FRM_pesee_precheptel_KeyDown(sender, e)
         End Select
 
 

@@ -33,7 +33,7 @@ Public Class FRM_renum
         End Select
     End Sub
 
-    Private Sub FRM_sortie_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FRM_renum_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Positionne_ecran(Me)
         Fichier_lire_tout_RE()
         CMD_supprimer.Visible = False

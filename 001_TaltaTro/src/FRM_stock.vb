@@ -105,7 +105,7 @@ Public Class FRM_stock
         End Select
     End Sub
 
-    Private Sub FRM_palpation_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub FRM_stock_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' The shared table goes back to two empty slots and PROVENANCE is cleared, undoing what
         ' Load set.
         TSTOCK = Nothing
