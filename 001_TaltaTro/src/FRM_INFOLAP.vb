@@ -183,7 +183,7 @@ Public Class FRM_infolap
                     End While
 
                     ' Every non-empty slot gets one item, known code or not.
-                    CHO_incident.Items.Add(New ItemData(CShort(EnrFiche.NumeroIncident(num_incident)), EnrFiche(num_incident).ToString))
+                    CHO_incident.Items.Add(New ItemData(EnrFiche.NumeroIncident(num_incident), EnrFiche(num_incident).ToString))
 
                     Me.TXT_incident.Visible = True
                     ' The back and forward buttons read the record slot at the list position,

@@ -802,7 +802,6 @@ Public Class FRM_saisie_mise_bas
                     ' Ok False leave no gap in the @ file.
                     Dim XXX As Short = 1
                     Ok = True           ' anomalie : Lapine.NumFemelle = 0
-                    Mise_bas_ecran = New TypMise_bas
                     ' In cage-change mode the rows follow the LCAGES cage list, empty cages
                     ' included, not the band's female list.
                     While Fil_femelle.Position < Fil_femelle.Length

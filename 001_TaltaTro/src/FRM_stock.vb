@@ -252,7 +252,7 @@ Public Class FRM_stock
         MAX = CShort(MAX - 1)
         Fichier_ecrire_tout_ST("ST" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE)
         ' Page then moves to a remaining entry of the same silo and option, or to a new entry.
-        If Not Cherche_stock() Then Page = 0
+        Cherche_stock()
         Prepare_ecran()
     End Sub
 

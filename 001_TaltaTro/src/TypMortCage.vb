@@ -149,9 +149,7 @@ Public Class TypMortCage
         ' The file must exist. A slot beyond its end raises EndOfStreamException.
         Using fs As IO.FileStream = IO.File.Open(fileName, IO.FileMode.Open, IO.FileAccess.Read)
             Using br As New IO.BinaryReader(fs)
-                Dim mortCage = GetInstance(br, i)
-                br.Close()
-                Return mortCage
+                Return GetInstance(br, i)
             End Using
         End Using
     End Function
