@@ -3048,7 +3048,7 @@ Module Fichier
         Dim Ecrivain As System.IO.StreamWriter
         Dim Cpt As Integer
 
-        Fichier = System.IO.File.Open(REP_PSION & "LSTBALAN.DAT", IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+        Fichier = System.IO.File.Open(REP_PSION & "LSTBALAN.DAT", IO.FileMode.Create, IO.FileAccess.Write)
         Ecrivain = New System.IO.StreamWriter(Fichier)
 
         For Cpt = 1 To NB_BALANCES
@@ -3059,9 +3059,10 @@ Module Fichier
             Ecrivain.WriteLine(TBALANCE(Cpt).NbBits)
             Ecrivain.WriteLine(TBALANCE(Cpt).Parite)
             Ecrivain.WriteLine(TBALANCE(Cpt).NbStops)
-            Ecrivain.WriteLine(TBALANCE(Cpt).PeseeEnKg)
-            Ecrivain.WriteLine(TBALANCE(Cpt).RecupAuto)
+            Ecrivain.WriteLine(TBALANCE(Cpt).PeseeEnKg = 1)
+            Ecrivain.WriteLine(TBALANCE(Cpt).RecupAuto = 1)
             Ecrivain.WriteLine(TBALANCE(Cpt).Portee)
+            Ecrivain.WriteLine(TBALANCE(Cpt).PortComm)
         Next
 
         Ecrivain.Close()
@@ -3115,7 +3116,7 @@ Module Fichier
         Dim Ecrivain As System.IO.StreamWriter
         Dim Cpt As Integer
 
-        Fichier = System.IO.File.Open(REP_PSION & "LSTLPUCE.DAT", IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+        Fichier = System.IO.File.Open(REP_PSION & "LSTLPUCE.DAT", IO.FileMode.Create, IO.FileAccess.Write)
         Ecrivain = New System.IO.StreamWriter(Fichier)
 
         For Cpt = 1 To NB_LECTEURS

@@ -48,6 +48,25 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub Les_listes_de_balances_et_de_lecteurs_se_relisent_apres_reecriture()
+        Donnees()
+        Lecture_fichier_balances()
+        NB_BALANCES = 1
+        TBALANCE(1).PeseeEnKg = 1
+        Ecriture_fichier_balances()
+        Lecture_fichier_balances()
+        Assert.Equal(1, NB_BALANCES)
+        Assert.Equal("K"c, TBALANCE(1).PortComm)
+        Assert.Equal(1S, TBALANCE(1).PeseeEnKg)
+        TLECTEUR = {Nothing, New TypLecteur("LP1", 12, 9600, 8, "N"c, 1), New TypLecteur("LP2", 14, 4800, 7, "E"c, 2)}
+        For Each Nombre As Integer In {2, 1}
+            NB_LECTEURS = Nombre
+            Ecriture_fichier_lecteurs()
+        Next
+        Assert.Equal(New String() {"LP1", "12", "9600", "8", "N", "1"}, Lignes("LSTLPUCE.DAT"))
+    End Sub
+
+    <Fact>
     Public Sub Calculette_et_a_propos()
         Donnees()
         Dim Resultat As String = "", Seul_point As String = "", Version As String = ""
