@@ -72,6 +72,7 @@ Public Module Start
                     sortie_impossible = True
 
                     Application.Exit()
+                    Exit Sub
 
                 Else
 
