@@ -40,10 +40,11 @@ Public Class FRM_change_cage2
                 EnrChange_cage.DateChangement = #12/30/1899#
                 EnrChange_cage.CodeOperateur = CODE_OPERATEUR
 
-                ' Add's third argument is Before, so the edited record goes back in at the
-                ' position it was removed from and the positions still match record numbers.
-                TCHANGE_CAGE.Remove(Page)
+                ' Add's third argument is Before, so the edited record goes in at its position and
+                ' the old one, moved one on, is removed: positions still match record numbers,
+                ' the last one included.
                 TCHANGE_CAGE.Add(EnrChange_cage, , Page)
+                TCHANGE_CAGE.Remove(Page + 1)
                 EnrChange_cage.PutInstance(REP_PSION & "CA" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, Page)
                 Return True
             End If
@@ -85,8 +86,8 @@ Public Class FRM_change_cage2
                 EnrChange_cage.CodeAnimal = Val(Me.NUM_lapine.Text)
                 EnrChange_cage.DateChangement = DATE_ACTIVE
                 EnrChange_cage.CodeOperateur = CODE_OPERATEUR
-                TCHANGE_CAGE.Remove(Page)
                 TCHANGE_CAGE.Add(EnrChange_cage, , Page)
+                TCHANGE_CAGE.Remove(Page + 1)
                 EnrChange_cage.PutInstance(REP_PSION & "CA" & Format(DATE_ACTIVE, "ddMMyy") & "." & NO_BANDE_ACTIVE, Page)
                 Return True
             Else
@@ -151,11 +152,11 @@ Public Class FRM_change_cage2
         EnrP.PutInstance(REP_PSION & nom_fichier, Page)
         EnrI.PutInstance(REP_PSION & nom_fichier, Rang)
 
-        TCHANGE_CAGE.Remove(Page)
         TCHANGE_CAGE.Add(EnrP, , Page)
+        TCHANGE_CAGE.Remove(Page + 1)
 
-        TCHANGE_CAGE.Remove(Rang)
         TCHANGE_CAGE.Add(EnrI, , Rang)
+        TCHANGE_CAGE.Remove(Rang + 1)
     End Sub
 
     '-----------------------------------------------------------
