@@ -256,7 +256,7 @@ Public Class FRM_incident
         ' C~p4 with B selected gives AUCUN, p2, p3. A later B~p5 placed after C would be missed.
         If CHO_incident.SelectedIndex <> -1 And ESPECE = "PORCS" Then
             CHO_plan.Items.Clear()
-            ' "AUCUN" at index 0 stands for no plan.
+            ' "AUCUN" at index 0 stands for no plan. The index of the plan chosen is what is saved.
             CHO_plan.Items.Add("AUCUN")
             Dim I As Short = 1
             Dim Cause1, Cause2 As String
@@ -382,7 +382,7 @@ Public Class FRM_incident
                     TINCIDENT(MAX_INC).Quantite = CShort(Val(NUM_qte.Text))
                     TINCIDENT(MAX_INC).CauseIncident = CType(CType(CHO_incident.SelectedItem, ItemData).Value, Short)
                     If CHO_plan.SelectedIndex <> -1 Then
-                        TINCIDENT(MAX_INC).PlanSanitaire = CType(CType(CHO_plan.SelectedItem, ItemData).Value, Short)
+                        TINCIDENT(MAX_INC).PlanSanitaire = CShort(CHO_plan.SelectedIndex)
                     Else
                         TINCIDENT(MAX_INC).PlanSanitaire = 0
                     End If
@@ -397,7 +397,7 @@ Public Class FRM_incident
                     TINCIDENT(Rang).Quantite = CShort(Val(NUM_qte.Text))
                     TINCIDENT(Rang).CauseIncident = CType(CType(CHO_incident.SelectedItem, ItemData).Value, Short)
                     If CHO_plan.SelectedIndex <> -1 Then
-                        TINCIDENT(Rang).PlanSanitaire = CType(CType(CHO_plan.SelectedItem, ItemData).Value, Short)
+                        TINCIDENT(Rang).PlanSanitaire = CShort(CHO_plan.SelectedIndex)
                     Else
                         TINCIDENT(Rang).PlanSanitaire = 0
                     End If
