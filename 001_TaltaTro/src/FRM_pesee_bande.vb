@@ -31,8 +31,8 @@ Public Class FRM_pesee_bande
         ' The record is written at rank Page of the daily file every time the screen is left.
         TMESURE(Page).PutInstance(REP_PSION & nom_fichier, Page)
 
-        ' Modif becomes True only when a weight was entered. On closing it decides whether the
-        ' daily file is kept or deleted.
+        ' Modif becomes True only when a weight was entered, or found in the file at load. On
+        ' closing it decides whether the daily file is kept or deleted.
         If Val(NUM_poids_lapine.Text) + Val(NUM_poids_portee.Text) <> 0 Then
             Modif = True
         End If
@@ -179,8 +179,8 @@ Public Class FRM_pesee_bande
                 nom_fichier = "PO" & Format$(DATE_ACTIVE, "ddMMyy") & "." & ThChaine.Complete_gauche(NO_BANDE_ACTIVE, 3, "0"c)
                 Fichier.Met_a_jour_repertoire(nom_fichier)
             Else
-                ' If no weight was entered during this session, the daily file and its directory
-                ' entry are removed.
+                ' If no weight was entered, in this session or an earlier one, the daily file and
+                ' its directory entry are removed.
                 File.Delete(REP_PSION & nom_fichier)
                 Fichier.Supprime_dans_repertoire(nom_fichier)
             End If
@@ -256,6 +256,9 @@ Public Class FRM_pesee_bande
 
         ' The file is always reloaded, whether it was just created or already existed.
         Fichier.Fichier_lire_tout_PO(nom_fichier)
+        For i As Short = 1 To MAX_P
+            If TMESURE(i).PoidsFemelle + TMESURE(i).PoidsPortee <> 0 Then Modif = True
+        Next
 
         ' Litter fields are shown only when a farrowing date is set and the active date is on or
         ' after it.

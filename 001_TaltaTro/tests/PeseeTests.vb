@@ -25,6 +25,16 @@ Public Class PeseeTests
         Assert.Equal(8S, TypMesure.GetInstance(Fichier("PO151226.001"), 2).NbPetits)
         Assert.Equal(1S, TypMesure.GetInstance(Fichier("PO151226.001"), 2).CodeOperateur)
         Assert.Contains("PO151226.001", Lignes("REP.TXT"))
+        ' Reopened the same day, the first doe's weight cleared: the second one's is kept.
+        Depuis_menu(Function(m) m.MNU_pesee_bande,
+                    Bande(1, "15/12/2026"),
+                    Sur(Of FRM_pesee_bande)(Sub(f)
+                                                f.NUM_poids_lapine.Text = ""
+                                                f.CMD_fermer.PerformClick()
+                                            End Sub),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Assert.Equal(4200, TypMesure.GetInstance(Fichier("PO151226.001"), 2).PoidsFemelle)
+        Assert.Contains("PO151226.001", Lignes("REP.TXT"))
     End Sub
 
     <Fact>
