@@ -81,9 +81,12 @@ Public Class FRM_petit_detail
     End Sub
 
     Private Sub FRM_petit_detail_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
-        ' Every activation restarts at animal 1.
-        iRang = 1
-        Prepare_ecran()
+        ' The first activation starts at animal 1. Later ones, after the calculator or a No to
+        ' the quit prompt, keep the screen as it is.
+        If iRang = 0 Then
+            iRang = 1
+            Prepare_ecran()
+        End If
     End Sub
 
     Private Sub FRM_petit_detail_Closing( _
