@@ -371,6 +371,7 @@ Partial Public Class FRM_sevrage
             End If
         Else
             MessageBox.Show("Probleme lors du dernier enregistrement")
+            e.Cancel = True
         End If
     End Sub
 

@@ -23,6 +23,31 @@ Public Class SevrageTests
     End Sub
 
     <Fact>
+    Public Sub Sevrage_porcs_reste_ouvert_sur_une_date_refusee()
+        Dim Dossier As String = Donnees()
+        Ligne("ESPECE.DAT", 1, "PORCS")
+        File.Copy(Dossier & "BANDE001.DAT", Dossier & "BANDE11.DAT")
+        File.Copy(Dossier & "LISTE001.DAT", Dossier & "LISTE11.DAT")
+        File.Copy(Dossier & "LCAGES.001", Dossier & "LCAGES.11")
+        Dim Ouvert As Boolean
+        Depuis_menu(Function(m) m.MNU_sevrage,
+                    Bande(1, "15/12/2026"),
+                    Sur(Of FRM_sevrage)(Sub(f)
+                                            f.NUM_sevres.Text = "9"
+                                            f.DAT_date_sevrage.Text = Format(Now.AddDays(5), "dd/MM/yyyy")
+                                            f.CMD_fermer.PerformClick()
+                                            Ouvert = f.Visible
+                                            f.DAT_date_sevrage.Text = Format(Now, "dd/MM/yyyy")
+                                            f.CMD_fermer.PerformClick()
+                                        End Sub),
+                    Message("Impossible de saisir dans le futur !"),
+                    Message("Probleme lors du dernier enregistrement"),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Assert.True(Ouvert)
+        Assert.Equal(9S, TypSevrage.GetInstance(Thinit.REP_PSION & "SE151226.11", 1).NbSevres)
+    End Sub
+
+    <Fact>
     Public Sub Sevrage_ne_montre_que_les_salles_de_sa_bande()
         Donnees()
         Dim Titre As String = ""
