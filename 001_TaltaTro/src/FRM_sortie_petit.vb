@@ -333,9 +333,10 @@ Public Class FRM_sortie_petit
 
     Private Sub NUM_petit_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUM_petit.LostFocus
 
-        ' AJOUT is reset on every exit from the field, so a number that is not found always counts
-        ' as a new entry.
+        ' AJOUT and the delete button are reset on every exit from the field, so a number that is
+        ' not found always counts as a new entry.
         AJOUT = True
+        BUT_supprimer.Visible = False
         If Val(NUM_petit.Text) <> 0 Then
 
             iRang = Recherche_rang_petit(Val(NUM_petit.Text))

@@ -111,17 +111,26 @@ Public Class PetitTests
         Assert.Contains("SORTIESP.DAT", Lignes("REP.TXT"))
 
         Dim Poids As String = ""
+        Dim Autre As Boolean
         Depuis_menu(Function(m) m.MNU_sorties_petits,
                     Sur(Of FRM_sortie_petit)(Sub(f)
                                                  f.NUM_petit.Focus()
                                                  f.NUM_petit.Text = "7005"
                                                  f.NUM_poids.Focus()
                                                  Poids = f.NUM_poids.Text
+                                                 f.NUM_petit.Focus()
+                                                 f.NUM_petit.Text = "7009"
+                                                 f.NUM_poids.Focus()
+                                                 Autre = f.BUT_supprimer.Visible
+                                                 f.NUM_petit.Focus()
+                                                 f.NUM_petit.Text = "7005"
+                                                 f.NUM_poids.Focus()
                                                  f.BUT_supprimer.PerformClick()
                                                  f.BUT_fermer.PerformClick()
                                              End Sub),
                     Message("Voulez-vous supprimer la sortie du petit 7005 ?", DialogResult.Yes))
         Assert.Equal("50", Poids)
+        Assert.False(Autre)
         Assert.False(File.Exists(Thinit.REP_PSION.Replace("\", "/") & "SORTIESP.DAT"))
     End Sub
 
