@@ -310,15 +310,15 @@ Public Class FRM_portee
 
         If DT_portee.Rows.Count > 0 Then
             If (Me.Tag = "SEVRAGE" And SAISIE_POIDS_PETIT_SEVRAGE = True) Or (Me.Tag = "MB" And SAISIE_POIDS_PETIT_MB = True) Then
-                ' Rows are normally saved only when the cursor leaves them, so the last row is
-                ' saved here. This happens when its weight is numeric, or otherwise when its
+                ' Rows are normally saved only when the cursor leaves them, so the current row L
+                ' is saved here. This happens when its weight is numeric, or otherwise when its
                 ' column 4 is numeric or it is the only row with a numeric number.
-                If IsNumeric(DT_portee.Rows(DT_portee.Rows.Count - 1).Item(5)) Then
-                    Enregistre_ligne(DT_portee.Rows.Count - 1)
+                If IsNumeric(DT_portee.Rows(L).Item(5)) Then
+                    Enregistre_ligne(L)
                 End If
             ElseIf (Me.Tag = "SEVRAGE" And SAISIE_POIDS_PETIT_SEVRAGE = False) Or (Me.Tag = "MB" And SAISIE_POIDS_PETIT_MB = False) Then
-                If IsNumeric(DT_portee.Rows(DT_portee.Rows.Count - 1).Item(4)) Or (DT_portee.Rows.Count = 1 And IsNumeric(DT_portee.Rows(DT_portee.Rows.Count - 1).Item(1))) Then
-                    Enregistre_ligne(DT_portee.Rows.Count - 1)
+                If IsNumeric(DT_portee.Rows(L).Item(4)) Or (DT_portee.Rows.Count = 1 And IsNumeric(DT_portee.Rows(L).Item(1))) Then
+                    Enregistre_ligne(L)
                 End If
             End If
         End If

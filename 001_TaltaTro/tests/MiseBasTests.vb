@@ -50,11 +50,14 @@ Public Class MiseBasTests
                            f.DG_portee.Item(0, 2) = "2"
                            f.Ajout_ligne()
                            f.DG_portee.Item(1, 3) = "M"
+                           ' Back on the first young, renumbered, then straight to Quitter.
+                           f.DG_portee.CurrentCell = New DataGridCell(0, 1)
+                           f.DG_portee.Item(0, 1) = "7"
                            f.BUT_quitter.PerformClick()
                        End Sub)
         Dim Mere As TypPorteeDetail2 = Detail(1)
         Assert.Equal(201, Mere.NumFemelle)
-        Assert.Equal(2005, Mere(1))
+        Assert.Equal(2007, Mere(1))
         Assert.Equal("F"c, Mere.SexePetit(1))
         Assert.Equal(2006, Mere(2))
         Assert.Equal("M"c, Mere.EtatPetit1(2))
