@@ -624,7 +624,7 @@ Public Class FRM_palpation
         Dim Frm_fiche As New FRM_fiche()
         Dim Rang_lapine As Integer
 
-        If CInt(NUM_lapine.Text) <> 0 Then
+        If Val(NUM_lapine.Text) <> 0 Then
             Rang_lapine = Recherche_rang_lapine(NUM_lapine.Text, "P")
             ' A rank of 0 means no stored record for this female.
             If Rang_lapine <> 0 Then

@@ -108,6 +108,20 @@ Public Class SailliePalpationTests
     End Sub
 
     <Fact>
+    Public Sub Palpation_fiche_sans_numero_de_mere_le_signale()
+        Donnees()
+        Depuis_menu(Function(m) m.MNU_palpation,
+                    Bande(1, "15/01/2026"),
+                    Sur(Of FRM_palpation)(Sub(f)
+                                              f.NUM_lapine.Text = ""
+                                              f.MNU_fiche.PerformClick()
+                                              f.CMD_fermer.PerformClick()
+                                          End Sub),
+                    Message("No de mere invalide !"),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+    End Sub
+
+    <Fact>
     Public Sub Palpation_les_fleches_de_cause_s_arretent_aux_deux_bouts()
         Donnees()
         Dim Causes As New List(Of String)
