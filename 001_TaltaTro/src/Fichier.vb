@@ -3084,6 +3084,7 @@ Module Fichier
         Do While Lecteur.Peek <> -1
             Cpt = Cpt + 1
             ReDim Preserve TLECTEUR(Cpt)
+            TLECTEUR(Cpt) = New TypLecteur("", 0, 0, 0, " "c, 0)
 
             Ligne = Lecteur.ReadLine()
             TLECTEUR(Cpt).Modele = Ligne
@@ -3104,6 +3105,7 @@ Module Fichier
             TLECTEUR(Cpt).NbStops = CShort(Ligne)
         Loop
 
+        NB_LECTEURS = Cpt
         Lecteur.Close()
 
     End Function

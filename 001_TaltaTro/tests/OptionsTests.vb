@@ -63,7 +63,11 @@ Public Class OptionsTests
             NB_LECTEURS = Nombre
             Ecriture_fichier_lecteurs()
         Next
-        Assert.Equal(New String() {"LP1", "12", "9600", "8", "N", "1"}, Lignes("LSTLPUCE.DAT"))
+        TLECTEUR = Nothing
+        Lecture_fichier_lecteurs()
+        Assert.Equal(1, NB_LECTEURS)
+        Assert.Equal("LP1", TLECTEUR(1).Modele)
+        Assert.Equal(9600S, TLECTEUR(1).Vitesse)
     End Sub
 
     <Fact>
