@@ -535,6 +535,8 @@ Partial Public Class FRM_sevrage
                 'ouvre fichier bande pour stocker lapines....
                 FrBandes = File.Open(REP_PSION & "BANDE" & NO_BANDE_ACTIVE & ".DAT", FileMode.Open, FileAccess.Read)
                 BrBandes = New BinaryReader(FrBandes)
+                ' Without a PETITS file for the band no litter file is made, as in rank order.
+                If Not File.Exists(REP_PSION & "PETITS." & NO_BANDE_ACTIVE) Then ID = 0
                 If ID <> 0 Then
                     'cree le fichier des porteedetails avec toutes les femelles de cages
                     'ouvre fichiers petits pour stocker porteedetail...

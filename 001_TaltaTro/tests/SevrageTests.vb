@@ -48,6 +48,19 @@ Public Class SevrageTests
     End Sub
 
     <Fact>
+    Public Sub Sevrage_par_cage_d_une_bande_identifiee_sans_fichier_de_petits()
+        Donnees()
+        Ligne("OPTIONS.DAT", 69, "Vrai")
+        Ligne("BANDES.DAT", 7, "1")
+        Depuis_menu(Function(m) m.MNU_sevrage,
+                    Bande(1, "15/01/2027"),
+                    Sur(Of FRM_sevrage)(Sub(f) f.CMD_fermer.PerformClick()),
+                    Message("Voulez-vous quitter ?", DialogResult.Yes))
+        Assert.Equal(101, TypSevrage.GetInstance(Thinit.REP_PSION & "SE150127.001", 1).NumFemelle)
+        Assert.False(File.Exists(Thinit.REP_PSION.Replace("\", "/") & "MA150127.001"))
+    End Sub
+
+    <Fact>
     Public Sub Sevrage_ne_montre_que_les_salles_de_sa_bande()
         Donnees()
         Dim Titre As String = ""
