@@ -90,7 +90,7 @@ Public Class FRM_incident
                 ' that label is what later lookups compare against.
                 Me.CHO_incident.Items.Add(New ItemData(LST_CODE_INCID(I), Strings.Left(LST_INCID(I), InStr(LST_INCID(I), "~") - 1)))
             Next I
-            Me.CHO_incident.SelectedIndex = 0
+            If NB_CAUSES_INCIDENT > 0 Then Me.CHO_incident.SelectedIndex = 0
             Rafraichir = False
         End If
 
@@ -498,7 +498,7 @@ Public Class FRM_incident
     Private Sub CMD_incident_right_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMD_incident_right.Click
         If CHO_incident.SelectedIndex < CHO_incident.Items.Count - 1 Then
             CHO_incident.SelectedIndex += 1
-        Else
+        ElseIf NB_CAUSES_INCIDENT > 0 Then
             CHO_incident.SelectedIndex = 0
         End If
     End Sub

@@ -59,6 +59,26 @@ Public Class MereTests
     End Sub
 
     <Fact>
+    Public Sub Incident_sans_causes_ouvre_et_demande_de_les_creer()
+        Dim Dossier As String = Donnees()
+        File.Delete(Dossier & "LSTINCID.DAT")
+        ' As at a fresh start, before any cause list was read.
+        Thinit.NB_CAUSES_INCIDENT = 0
+        Depuis_menu(Function(m) m.MNU_incident,
+                    Sur(Of FRM_incident)(Sub(f)
+                                             f.CMD_incident_right.PerformClick()
+                                             f.NUM_lapine.Text = "102"
+                                             f.DAT_incident.Text = "05/12/2026"
+                                             f.CMD_valider.PerformClick()
+                                             f.CMD_quitter.PerformClick()
+                                             f.CMD_quitter.PerformClick()
+                                         End Sub),
+                    Message("Tout est correct ?", DialogResult.Yes),
+                    Message("Creer vos types d'incidents"))
+        Assert.False(File.Exists(Dossier & "INCIDENT.DAT"))
+    End Sub
+
+    <Fact>
     Public Sub Supprimer_un_incident_garde_l_operateur_de_l_autre()
         Donnees()
         Dim Incident As Action(Of FRM_incident, String, Integer) =
