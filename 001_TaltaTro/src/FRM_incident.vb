@@ -283,7 +283,7 @@ Public Class FRM_incident
                 End While
                 Me.TBX_plan.Visible = True
                 Me.LBL_plan.Visible = True
-                If CHO_plan.SelectedIndex <> 0 Then Me.CMD_plan_left.Visible = True
+                If CHO_plan.SelectedIndex > 0 Then Me.CMD_plan_left.Visible = True
                 If CHO_plan.SelectedIndex <> CHO_plan.Items.Count - 1 Then Me.CMD_plan_right.Visible = True
             Else
                 Me.TBX_plan.Visible = False
