@@ -56,7 +56,7 @@ Public Class FRM_sortie_petit
                             .Refus = Val(NUM_refus.Text)
                         End If
 
-                        .NbJNonConso = CShort(NUM_nbJ_nonConso.Text)
+                        .NbJNonConso = Val(NUM_nbJ_nonConso.Text)
                         .Diarrhee = (TBX_DExt.Text = "X")
                         .Malade = (TBX_malade.Text = "X")
                         .CodeOperateur = CODE_OPERATEUR
@@ -274,10 +274,10 @@ Public Class FRM_sortie_petit
         Loop
         TForFich.Close()
 
-        ' The cause list just loaded comes from LSPMORTS, so 1 records that the MORT causes are
-        ' showing. TBX_type_sortie_LostFocus reloads causes only when the selected type differs
-        ' from this value.
-        iType_sortie_petit = 1
+        ' The cause list just loaded comes from LSPMORTS, so MORT's index in the combo built below
+        ' records that the MORT causes are showing. TBX_type_sortie_LostFocus reloads causes only
+        ' when the selected type differs from this value.
+        iType_sortie_petit = If(File.Exists(REP_PSION & "LSPREFOR.DAT"), 1, 0)
         CBX_type_sortie.Items.Clear()
         If File.Exists(REP_PSION & "LSPREFOR.DAT") Then
             CBX_type_sortie.Items.Add("REFORME")
@@ -405,11 +405,11 @@ Public Class FRM_sortie_petit
 
             Dim F As FileStream
 
-            ' The index is mapped to a list file as 0 REFORME, 1 MORT, 2 ELIMINATION. This matches
-            ' the combo order only when all three list files exist.
-            If CBX_type_sortie.SelectedIndex = 0 Then
+            ' The type's name gives its list file, as the combo holds only the types whose file
+            ' exists.
+            If CStr(CBX_type_sortie.SelectedItem) = "REFORME" Then
                 F = File.Open(REP_PSION & "LSPREFOR.DAT", FileMode.Open, FileAccess.Read)
-            ElseIf CBX_type_sortie.SelectedIndex = 1 Then
+            ElseIf CStr(CBX_type_sortie.SelectedItem) = "MORT" Then
                 F = File.Open(REP_PSION & "LSPMORTS.DAT", FileMode.Open, FileAccess.Read)
             Else
                 F = File.Open(REP_PSION & "LSPELIMI.DAT", FileMode.Open, FileAccess.Read)

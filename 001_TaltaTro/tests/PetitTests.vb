@@ -135,6 +135,26 @@ Public Class PetitTests
     End Sub
 
     <Fact>
+    Public Sub Sortie_de_petit_sans_reforme_prend_les_causes_du_type_choisi()
+        Dim Dossier As String = Donnees()
+        File.Delete(Dossier & "LSPREFOR.DAT")
+        Dim Cause As String = ""
+        Depuis_menu(Function(m) m.MNU_sorties_petits,
+                    Sur(Of FRM_sortie_petit)(Sub(f)
+                                                 f.NUM_petit.Focus()
+                                                 f.NUM_petit.Text = "7005"
+                                                 f.TBX_type_sortie.Focus()
+                                                 Touche(f.TBX_type_sortie, Keys.Right)
+                                                 f.TBX_cause.Focus()
+                                                 Cause = f.CBX_cause.SelectedItem.ToString
+                                                 f.NUM_nbJ_nonConso.Text = ""
+                                                 f.BUT_fermer.PerformClick()
+                                             End Sub))
+        Assert.Equal("PETIT POIDS", Cause)
+        Assert.Equal(0S, TypSortie.GetInstance(Thinit.REP_PSION & "SORTIESP.DAT", 1).NbJNonConso)
+    End Sub
+
+    <Fact>
     Public Sub Sortie_de_porcelet_modifiee_garde_son_poids_en_grammes()
         Donnees()
         Ligne("ESPECE.DAT", 1, "PORCS")
