@@ -88,9 +88,9 @@ Public Class FRM_Adoption
         If ESPECE = "PORCS" Then
             ' Pig weights are stored multiplied by 1000, so 2 becomes 2000. Prepare_ecran divides
             ' by 1000 for display, so both must change together.
-            Enr_adoption.Poids = CInt(NUM_poids.Text) * 1000
+            Enr_adoption.Poids = Val(NUM_poids.Text) * 1000
         Else
-            Enr_adoption.Poids = CInt(NUM_poids.Text)
+            Enr_adoption.Poids = Val(NUM_poids.Text)
         End If
 
         ' Gère les doublons 
@@ -203,7 +203,7 @@ Public Class FRM_Adoption
                 NUM_poids.Text = ""
             Else
                 If ESPECE = "PORCS" Then
-                    NUM_poids.Text = CStr(TADOPTION(Page).Poids / 1000)
+                    NUM_poids.Text = Trim(Str(TADOPTION(Page).Poids / 1000))
                 Else
                     NUM_poids.Text = CStr(CInt(TADOPTION(Page).Poids))
                 End If
@@ -433,7 +433,7 @@ Public Class FRM_Adoption
     End Sub
     Private Sub NUM_baby_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUM_baby.LostFocus
         ' A baby number of 1000 is cleared to 0, so it counts as empty when saved.
-        If CDbl(NUM_baby.Text) = 1000 Then NUM_baby.Text = CStr(0)
+        If Val(NUM_baby.Text) = 1000 Then NUM_baby.Text = CStr(0)
     End Sub
     Private Sub NUM_lapine_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles NUM_lapine.KeyPress
         If Asc(e.KeyChar) = 27 Then

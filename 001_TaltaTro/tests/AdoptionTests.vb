@@ -11,10 +11,14 @@ Public Class AdoptionTests
                     Bande(1, "15/12/2026"),
                     Sur(Of FRM_Adoption)(Sub(f)
                                              f.NUM_lapine.Text = "101"
+                                             ' The young's number cleared then typed, and no weight.
+                                             f.NUM_baby.Focus()
+                                             f.NUM_baby.Text = ""
+                                             f.NUM_lapine.Focus()
                                              f.NUM_baby.Text = "25"
-                                             f.NUM_poids.Text = "60"
                                              Touche(f.NUM_baby, Keys.Escape)
                                          End Sub))
+        Assert.Equal(0S, Adoption(1).Poids)
         Dim Parcours As String = ""
         Dim Deux As Integer
         Depuis_menu(Function(m) m.MNU_adoption,
@@ -42,6 +46,30 @@ Public Class AdoptionTests
         Assert.Equal(55S, Adoption(1).Poids)
         Assert.Equal(New Date(2026, 12, 15), Adoption(1).DateAdoption)
         Assert.Contains("ADOPTION.001", Lignes("REP.TXT"))
+    End Sub
+
+    <Fact>
+    Public Sub Adoption_de_porcelet_garde_les_decimales_du_poids()
+        Dim Dossier As String = Donnees()
+        Ligne("ESPECE.DAT", 1, "PORCS")
+        File.Copy(Dossier & "BANDE001.DAT", Dossier & "BANDE11.DAT")
+        File.Copy(Dossier & "LISTE001.DAT", Dossier & "LISTE11.DAT")
+        ' Saved as a scale gives it, then shown again and saved once more.
+        For Each Poids As String In {"2.5", ""}
+            Depuis_menu(Function(m) m.MNU_adoption,
+                        Bande(1, "15/12/2026"),
+                        Sur(Of FRM_Adoption)(Sub(f)
+                                                 If Poids = "" Then
+                                                     Touche(f.NUM_baby, Keys.Left)
+                                                 Else
+                                                     f.NUM_lapine.Text = "101"
+                                                     f.NUM_baby.Text = "25"
+                                                     f.NUM_poids.Text = Poids
+                                                 End If
+                                                 Touche(f.NUM_baby, Keys.Escape)
+                                             End Sub))
+        Next
+        Assert.Equal(2500S, TypAdoption.GetInstance(Thinit.REP_PSION & "ADOPTION.11", 1).Poids)
     End Sub
 
     <Fact>
