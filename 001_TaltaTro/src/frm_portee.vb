@@ -743,6 +743,8 @@ Public Class FRM_portee
             NUM_edit.Visible = False
             DG_portee.Focus()
         ElseIf e.KeyCode = Keys.Escape Then
+            ' The cell's own text is put back, since hiding the editor commits it in LostFocus.
+            NUM_edit.Text = DG_portee.Item(L, C).ToString
             NUM_edit.Visible = False
             DG_portee.Focus()
         End If

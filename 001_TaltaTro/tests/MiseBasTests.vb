@@ -53,6 +53,10 @@ Public Class MiseBasTests
                            ' Back on the first young, renumbered, then straight to Quitter.
                            f.DG_portee.CurrentCell = New DataGridCell(0, 1)
                            f.DG_portee.Item(0, 1) = "7"
+                           ' A number typed in the editor, then given up with Escape.
+                           Touche(f.DG_portee, Keys.D9)
+                           f.NUM_edit.Text = "9"
+                           Touche(f.NUM_edit, Keys.Escape)
                            f.BUT_quitter.PerformClick()
                        End Sub)
         Dim Mere As TypPorteeDetail2 = Detail(1)
