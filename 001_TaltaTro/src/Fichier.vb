@@ -3093,7 +3093,7 @@ Module Fichier
             TLECTEUR(Cpt).LongueurMessage = CShort(Ligne)
 
             Ligne = Lecteur.ReadLine()
-            TLECTEUR(Cpt).Vitesse = CShort(Ligne)
+            TLECTEUR(Cpt).Vitesse = CInt(Ligne)
 
             Ligne = Lecteur.ReadLine()
             TLECTEUR(Cpt).NbBits = CShort(Ligne)

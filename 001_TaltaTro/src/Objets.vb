@@ -251,10 +251,7 @@ End Class
 Public Class TypLecteur
     Private _modele As String
     Private _longueurMessage As Short
-    ''' <summary>
-    ''' Vitesse is a Short, so it can hold values up to 32767 only.
-    ''' </summary>
-    Private _vitesse As Short
+    Private _vitesse As Integer
     Private _nbBits As Short
     ''' <summary>
     ''' Parite is kept as a single Char.
@@ -266,7 +263,7 @@ Public Class TypLecteur
     ''' Reader settings are held in memory only. This class has no file I/O and no parameterless
     ''' constructor, and nothing given to it is checked.
     ''' </summary>
-    Public Sub New(ByVal modele As String, ByVal longueurMessage As Short, ByVal vitesse As Short, ByVal nbBits As Short, ByVal parite As Char, ByVal nbstops As Short)
+    Public Sub New(ByVal modele As String, ByVal longueurMessage As Short, ByVal vitesse As Integer, ByVal nbBits As Short, ByVal parite As Char, ByVal nbstops As Short)
         Me._modele = modele
         Me._longueurMessage = longueurMessage
         Me._vitesse = vitesse
@@ -291,11 +288,11 @@ Public Class TypLecteur
             _longueurMessage = value
         End Set
     End Property
-    Public Property Vitesse() As Short
+    Public Property Vitesse() As Integer
         Get
             Return _vitesse
         End Get
-        Set(ByVal value As Short)
+        Set(ByVal value As Integer)
             _vitesse = value
         End Set
     End Property

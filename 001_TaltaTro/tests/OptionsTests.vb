@@ -64,10 +64,11 @@ Public Class OptionsTests
             Ecriture_fichier_lecteurs()
         Next
         TLECTEUR = Nothing
+        Ligne("LSTLPUCE.DAT", 3, "38400")
         Lecture_fichier_lecteurs()
         Assert.Equal(1, NB_LECTEURS)
         Assert.Equal("LP1", TLECTEUR(1).Modele)
-        Assert.Equal(9600S, TLECTEUR(1).Vitesse)
+        Assert.Equal(38400, TLECTEUR(1).Vitesse)
     End Sub
 
     <Fact>
