@@ -498,7 +498,7 @@ Public Class FRM_incident
     Private Sub CMD_incident_right_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMD_incident_right.Click
         If CHO_incident.SelectedIndex < CHO_incident.Items.Count - 1 Then
             CHO_incident.SelectedIndex += 1
-        ElseIf NB_CAUSES_INCIDENT > 0 Then
+        ElseIf CHO_incident.Items.Count > 0 Then
             CHO_incident.SelectedIndex = 0
         End If
     End Sub
